@@ -87,8 +87,8 @@ Public Class FormSettings : Implements IDisposable
             End If
             If mForm.WindowState = FormWindowState.Normal Then
                 Dim x, y As Integer
-                x = sDBTable.Record("Left")
-                y = sDBTable.Record("Top")
+                x = sDBTable.Record()("Left")
+                y = sDBTable.Record()("Top")
                 mForm.SetDesktopLocation(x, y)
             End If
         Catch ex As Exception
@@ -104,8 +104,8 @@ Public Class FormSettings : Implements IDisposable
             End If
             If mForm.WindowState = FormWindowState.Normal Then
                 Dim w, h As Integer
-                w = sDBTable.Record("Width")
-                h = sDBTable.Record("Height")
+                w = sDBTable.Record()("Width")
+                h = sDBTable.Record()("Height")
                 mForm.Size = New Size(w, h)
             End If
         Catch ex As Exception
@@ -120,7 +120,7 @@ Public Class FormSettings : Implements IDisposable
                 Exit Sub
             End If
             ' Save stores the state as FormWindowState, so the value maps straight back.
-            mForm.WindowState = sDBTable.Record("WindowState")
+            mForm.WindowState = sDBTable.Record()("WindowState")
         Catch ex As Exception
             ex.Source = mClassName & "RestoreState()" & ex.Source
             Throw ex

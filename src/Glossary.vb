@@ -35,6 +35,8 @@ Public Class Glossary
 
 
     Sub New()
+        ' The language dialog of a first start reaches the glossary through gGlossary.
+        gGlossary = Me
         InitRTM()
     End Sub
 

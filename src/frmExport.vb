@@ -1,6 +1,6 @@
 Public Class frmExport
 
-  Private mExporter As dorrelin.Glossary.DataAccess.Exporter
+  Private mExporter As DataAccess.Exporter
   Private mGUIUpdating As Boolean = False
 
   ''' <summary>
@@ -41,16 +41,16 @@ Public Class frmExport
 
     ' No Case Else, so an unlisted export type leaves every format option unchecked.
     Select Case mExporter.ExportType
-      Case Glossary.DataAccess.eExportType.CSV : optFormat2.Checked = True
-      Case Glossary.DataAccess.eExportType.HTML : optFormat4.Checked = True
-      Case Glossary.DataAccess.eExportType.TXT : optFormat3.Checked = True
-      Case Glossary.DataAccess.eExportType.XML : optFormat1.Checked = True
+      Case DataAccess.eExportType.CSV : optFormat2.Checked = True
+      Case DataAccess.eExportType.HTML : optFormat4.Checked = True
+      Case DataAccess.eExportType.TXT : optFormat3.Checked = True
+      Case DataAccess.eExportType.XML : optFormat1.Checked = True
     End Select
 
     Select Case mExporter.RTFFormat
-      Case Glossary.DataAccess.eRTFFormat.Clear : optRTF2.Checked = True
-      Case Glossary.DataAccess.eRTFFormat.HTML : optRTF3.Checked = True
-      Case Glossary.DataAccess.eRTFFormat.Keep : optRTF1.Checked = True
+      Case DataAccess.eRTFFormat.Clear : optRTF2.Checked = True
+      Case DataAccess.eRTFFormat.HTML : optRTF3.Checked = True
+      Case DataAccess.eRTFFormat.Keep : optRTF1.Checked = True
     End Select
 
     txFile.Text = mExporter.ExportFile
@@ -99,31 +99,31 @@ Public Class frmExport
       txFile.Text = mExporter.ExportFile
 
       Select Case mExporter.ExportType
-        Case Glossary.DataAccess.eExportType.CSV : optFormat2.Checked = True
-        Case Glossary.DataAccess.eExportType.HTML : optFormat4.Checked = True
-        Case Glossary.DataAccess.eExportType.TXT : optFormat3.Checked = True
-        Case Glossary.DataAccess.eExportType.XML : optFormat1.Checked = True
+        Case DataAccess.eExportType.CSV : optFormat2.Checked = True
+        Case DataAccess.eExportType.HTML : optFormat4.Checked = True
+        Case DataAccess.eExportType.TXT : optFormat3.Checked = True
+        Case DataAccess.eExportType.XML : optFormat1.Checked = True
       End Select
 
     End If
   End Sub
 
   Private Sub optFormat1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFormat1.CheckedChanged
-    If Not mGUIUpdating AndAlso optFormat1.Checked Then mExporter.ExportType = Glossary.DataAccess.eExportType.XML
+    If Not mGUIUpdating AndAlso optFormat1.Checked Then mExporter.ExportType = DataAccess.eExportType.XML
   End Sub
 
   Private Sub optFormat2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFormat2.CheckedChanged
-    If Not mGUIUpdating AndAlso optFormat2.Checked Then mExporter.ExportType = Glossary.DataAccess.eExportType.CSV
+    If Not mGUIUpdating AndAlso optFormat2.Checked Then mExporter.ExportType = DataAccess.eExportType.CSV
   End Sub
 
   Private Sub optFormat3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFormat3.CheckedChanged
-    If Not mGUIUpdating AndAlso optFormat3.Checked Then mExporter.ExportType = Glossary.DataAccess.eExportType.TXT
+    If Not mGUIUpdating AndAlso optFormat3.Checked Then mExporter.ExportType = DataAccess.eExportType.TXT
   End Sub
 
   Private Sub optFormat4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFormat4.CheckedChanged
     ' Setting optRTF3 fires its own handler, which sets RTFFormat to HTML.
     If Not mGUIUpdating AndAlso optFormat4.Checked Then
-      mExporter.ExportType = Glossary.DataAccess.eExportType.HTML
+      mExporter.ExportType = DataAccess.eExportType.HTML
 
       ' Wenn HTML-Format gewählt wird --> Radio-Button 3 setzen weil "Keep" sonst ein totaler Unfug ist.
       optRTF3.Checked = True
@@ -132,15 +132,15 @@ Public Class frmExport
 
 
   Private Sub optRTF1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRTF1.CheckedChanged
-    If Not mGUIUpdating AndAlso optRTF1.Checked Then mExporter.RTFFormat = Glossary.DataAccess.eRTFFormat.Keep
+    If Not mGUIUpdating AndAlso optRTF1.Checked Then mExporter.RTFFormat = DataAccess.eRTFFormat.Keep
   End Sub
 
   Private Sub optRTF2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRTF2.CheckedChanged
-    If Not mGUIUpdating AndAlso optRTF2.Checked Then mExporter.RTFFormat = Glossary.DataAccess.eRTFFormat.Clear
+    If Not mGUIUpdating AndAlso optRTF2.Checked Then mExporter.RTFFormat = DataAccess.eRTFFormat.Clear
   End Sub
 
   Private Sub optRTF3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRTF3.CheckedChanged
-    If Not mGUIUpdating AndAlso optRTF3.Checked Then mExporter.RTFFormat = Glossary.DataAccess.eRTFFormat.HTML
+    If Not mGUIUpdating AndAlso optRTF3.Checked Then mExporter.RTFFormat = DataAccess.eRTFFormat.HTML
   End Sub
 
 

@@ -166,6 +166,13 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Applies the localised captions at the start.
+    ''' </summary>
+    Private Sub InitGUI()
+        ChangeLanguage()
+    End Sub
+
+    ''' <summary>
     ''' Each number selects a text from the current localisation. Some labels share one text,
     ''' such as 502 for both language labels.
     ''' </summary>

@@ -412,7 +412,7 @@ Namespace DataAccess
             DataTabel = New DataTable
             With DataTabel
                 .TableName = "SQLiteTable"
-                .Locale = Globalization.CultureInfo.InvariantCulture
+                .Locale = System.Globalization.CultureInfo.InvariantCulture
             End With
 
             Adapter.Fill(DataTabel)

@@ -245,6 +245,7 @@ Namespace DataAccess
                     Dim lColumn As Integer
                     Dim lNewDataRow As DataRow
                     ReDim lValues(mTable.Columns.Count - 1)
+                    lReader.Read()
                     lReader.GetValues(lValues)
                     Try
                         ' Rows.Add can reject the whole array. The fallback copies the values
@@ -524,6 +525,7 @@ Namespace DataAccess
                     lReader = mCommandReader.ExecuteReader
                     Try
                         ReDim lValues(mTable.Columns.Count - 1)
+                        lReader.Read()
                         lReader.GetValues(lValues)
                         mDataRow = mTable.Rows(0)
                         mDataRow.ItemArray = lValues

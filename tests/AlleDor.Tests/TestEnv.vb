@@ -1,0 +1,48 @@
+Imports Microsoft.Win32
+Imports System.Reflection
+
+''' <summary>
+''' A fresh start for each test: no registry key, no default folder, an English culture (so that
+''' the first start asks no language question), no open glossary.
+''' </summary>
+Public Module TestEnv
+
+    Public ReadOnly Property DefaultFolder() As String
+        Get
+            Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Dorrelin", "Glossary")
+        End Get
+    End Property
+
+    Public Sub Reset()
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            lForm.Dispose()
+        Next
+        AlleDor.DataAccess.DBHelper.CloseConnection()
+        Registry.CurrentUser.DeleteSubKeyTree("software\dorrelin", False)
+        Dim lFolder As String = Path.GetDirectoryName(DefaultFolder)
+        If Directory.Exists(lFolder) Then Directory.Delete(lFolder, True)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+    End Sub
+
+    ''' <summary>
+    ''' Starts the main window as the program does: New frmMain creates the glossary, Show loads it.
+    ''' </summary>
+    Public Function StartMain() As frmMain
+        Dim lForm As New frmMain
+        lForm.Show()
+        Application.DoEvents()
+        Return lForm
+    End Function
+
+    ''' <summary>
+    ''' Reads a private field of the program's objects.
+    ''' </summary>
+    Public Function Field(ByVal pObject As Object, ByVal pName As String) As Object
+        Return pObject.GetType().GetField(pName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(pObject)
+    End Function
+
+    Public Function Query(ByVal pSQL As String) As DataTable
+        Return AlleDor.DataAccess.DBHelper.Selection(pSQL)
+    End Function
+
+End Module
