@@ -20,3 +20,4 @@ Public Class StartTests
     End Sub
 
 End Class
+

@@ -17,6 +17,7 @@ Public Module TestEnv
         For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
             lForm.Dispose()
         Next
+        AlleDor.GlobalData.gMainForm = Nothing
         AlleDor.DataAccess.DBHelper.CloseConnection()
         Registry.CurrentUser.DeleteSubKeyTree("software\dorrelin", False)
         Dim lFolder As String = Path.GetDirectoryName(DefaultFolder)
@@ -39,6 +40,10 @@ Public Module TestEnv
     ''' </summary>
     Public Function Field(ByVal pObject As Object, ByVal pName As String) As Object
         Return pObject.GetType().GetField(pName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(pObject)
+    End Function
+
+    Public Function NewGlossary() As Glossary
+        Return New Glossary()
     End Function
 
     Public Function Query(ByVal pSQL As String) As DataTable
