@@ -2,18 +2,18 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the modal dialogs a test runs into, as a user would: each answer clicks the button of
-''' that caption on the next dialog that shows, or closes it when no button has that caption, and
-''' keeps what the dialog said.
+''' that caption on the next dialog that shows, or closes it when no button has that caption, or,
+''' given as an action, acts on the dialog; what each dialog said is kept.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
 
     Private WithEvents mTimer As New Timer With {.Interval = 50}
-    Private mAnswers As New Queue(Of String)
+    Private mAnswers As New Queue(Of Object)
     Public ReadOnly Seen As New List(Of String)
 
-    Public Sub New(ByVal ParamArray pAnswers() As String)
-        For Each lAnswer As String In pAnswers
+    Public Sub New(ByVal ParamArray pAnswers() As Object)
+        For Each lAnswer As Object In pAnswers
             mAnswers.Enqueue(lAnswer)
         Next
         mTimer.Start()
@@ -23,9 +23,13 @@ Public Class Dialogs
         For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not lForm.Modal OrElse Not lForm.Visible Then Continue For
             Dim lMessage As Object = lForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(lForm)
-            Seen.Add(If(lMessage, lForm.Text).ToString())
-            Dim lAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), "")
-            Dim lButton As Button = AllControls(lForm).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = lAnswer)
+            Seen.Add(If(lMessage, String.Join(" ", New Control() {lForm}.Concat(AllControls(lForm)).Select(Function(c) c.Text))).ToString())
+            Dim lAnswer As Object = If(mAnswers.Count > 0, mAnswers.Dequeue(), "")
+            If TypeOf lAnswer Is Action(Of Form) Then
+                CType(lAnswer, Action(Of Form))(lForm)
+                Exit For
+            End If
+            Dim lButton As Button = AllControls(lForm).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = lAnswer.ToString())
             If lButton IsNot Nothing Then lButton.PerformClick() Else lForm.Close()
             Exit For
         Next

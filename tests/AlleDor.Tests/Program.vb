@@ -9,25 +9,49 @@ Imports NUnit.Framework.Internal
 Public Module Program
 
     <STAThread()> _
-    Public Function Main(ByVal pArgs() As String) As Integer
+    Public Function Main() As Integer
         Dim lRunner As New NUnitTestAssemblyRunner(New DefaultTestAssemblyBuilder())
         Dim lSettings As New Dictionary(Of String, Object)
         lSettings(NUnit.FrameworkPackageSettings.NumberOfTestWorkers) = 0
         lRunner.Load(GetType(Program).Assembly, lSettings)
-        Dim lResult As ITestResult = lRunner.Run(TestListener.NULL, TestFilter.Empty)
-        Report(lResult)
+        ' TEST_FILTER runs only the tests whose full name matches it as a regular expression (an
+        ' argument would reach the program as a glossary file).
+        Dim lFilter As TestFilter = TestFilter.Empty
+        Dim lPattern As String = Environment.GetEnvironmentVariable("TEST_FILTER")
+        If Not String.IsNullOrEmpty(lPattern) Then lFilter = TestFilter.FromXml(TNode.FromXml("<filter><test re=""1"">" & lPattern & "</test></filter>"))
+        Dim lResult As ITestResult = lRunner.Run(New Listener(Console.Out), lFilter)
         Console.WriteLine("{0} passed, {1} failed", lResult.PassCount, lResult.FailCount)
         Return If(lResult.FailCount = 0 AndAlso lResult.PassCount > 0, 0, 1)
     End Function
 
-    Private Sub Report(ByVal pResult As ITestResult)
-        If Not pResult.HasChildren Then
-            Console.WriteLine("{0}: {1}", pResult.ResultState.Status, pResult.FullName)
-            If pResult.ResultState.Status = TestStatus.Failed Then Console.WriteLine(pResult.Message & pResult.StackTrace)
-        End If
-        For Each lChild As ITestResult In pResult.Children
-            Report(lChild)
-        Next
-    End Sub
+    ''' <summary>
+    ''' Prints each test as it ends, with the message of a failure, to the console as it was before
+    ''' the run (NUnit captures the console while a test runs).
+    ''' </summary>
+    Private Class Listener
+        Implements ITestListener
+
+        Private mOut As IO.TextWriter
+
+        Public Sub New(ByVal pOut As IO.TextWriter)
+            mOut = pOut
+        End Sub
+
+        Public Sub TestStarted(ByVal pTest As ITest) Implements ITestListener.TestStarted
+        End Sub
+
+        Public Sub TestFinished(ByVal pResult As ITestResult) Implements ITestListener.TestFinished
+            If pResult.HasChildren Then Return
+            mOut.WriteLine("{0}: {1}", pResult.ResultState.Status, pResult.FullName)
+            If pResult.ResultState.Status = TestStatus.Failed Then mOut.WriteLine(pResult.Message & pResult.StackTrace)
+            mOut.Flush()
+        End Sub
+
+        Public Sub TestOutput(ByVal pOutput As TestOutput) Implements ITestListener.TestOutput
+        End Sub
+
+        Public Sub SendMessage(ByVal pMessage As TestMessage) Implements ITestListener.SendMessage
+        End Sub
+    End Class
 
 End Module

@@ -1,0 +1,104 @@
+Imports System.Reflection
+
+<TestFixture()> _
+Public Class OwnClassesTests
+
+    <SetUp()> _
+    Public Sub SetUp()
+        TestEnv.Reset()
+    End Sub
+
+    <Test()> _
+    Public Sub RecentFilesAreNewestFirstOnceAndFiveAtMost()
+        gGlossary = TestEnv.NewGlossary()
+        Dim lMRU As New MRU
+        For Each lName As String In {"a", "b", "c", "d", "e", "f", "c"}
+            lMRU.Add("/g/" & lName & ".GL3")
+        Next
+
+        Dim lKept As New MRU
+        Assert.That(Enumerable.Range(0, 5).Select(Function(i) lKept.GetOne(i)), _
+                    Iz.EqualTo({"/g/c.GL3", "/g/f.GL3", "/g/e.GL3", "/g/d.GL3", "/g/b.GL3"}))
+        Assert.That(lKept.GetOne(5), Iz.Empty)
+    End Sub
+
+    <Test()> _
+    Public Sub OpenedFilesShowInTheFileMenuAfterARestart()
+        Dim lFirst As String = Path.Combine(TestEnv.DefaultFolder, "First.GL3")
+        Dim lSecond As String = Path.Combine(TestEnv.DefaultFolder, "Second.GL3")
+        With TestEnv.NewGlossary()
+            .SetDataBaseNew(lFirst)
+            .SetDataBaseNew(lSecond)
+        End With
+        AlleDor.DataAccess.DBHelper.CloseConnection()
+        Dim lMain As frmMain = TestEnv.StartMain()
+        lMain.LoadData(lFirst)
+        lMain.Dispose()
+
+        lMain = TestEnv.StartMain()
+        Assert.That(gGlossary.DataBaseName, Iz.EqualTo(lFirst))
+        Assert.That(RecentFiles(lMain), Iz.EqualTo({lFirst, lSecond}))
+
+        lMain.TSMRU2.PerformClick()
+        Assert.That(gGlossary.DataBaseName, Iz.EqualTo(lSecond))
+        Assert.That(RecentFiles(lMain), Iz.EqualTo({lSecond, lFirst}))
+    End Sub
+
+    ''' <summary>
+    ''' The files of the visible recent-file items of the File menu, top down.
+    ''' </summary>
+    Private Function RecentFiles(ByVal pMain As frmMain) As IEnumerable(Of String)
+        Dim lMRU As MRU = CType(TestEnv.Field(pMain, "mMRUFiles"), MRU)
+        Dim lItems() As ToolStripMenuItem = {pMain.TSMRU1, pMain.TSMRU2, pMain.TSMRU3, pMain.TSMRU4, pMain.TSMRU5}
+        Return Enumerable.Range(0, 5).Where(Function(i) lItems(i).Available).Select(Function(i) lMRU.GetOne(i)).ToList()
+    End Function
+
+    <Test()> _
+    Public Sub AnErrorShowsTheErrorDialogAndIsLogged()
+        gGlossary = TestEnv.NewGlossary()
+        Using lDialogs As New Dialogs("OK")
+            Helper.ShowErr(New InvalidOperationException("Something broke"))
+            Assert.That(lDialogs.Seen.Single(), Does.Contain("Something broke"))
+        End Using
+        Dim lLog As String = File.ReadAllText(Path.Combine(TestEnv.DefaultFolder, Helper.GetExeName(False) & ".Log.txt"))
+        Assert.That(lLog, Does.Contain("Something broke"))
+    End Sub
+
+    <Test()> _
+    Public Sub InputBoxReturnsTheTextOnOKAndNothingOnCancel()
+        Using lDialogs As New Dialogs("OK", "Cancel")
+            Assert.That(Helper.InputBox("Name?", "Title", "typed"), Iz.EqualTo("typed"))
+            Assert.That(Helper.InputBox("Name?", "Title", "typed"), Iz.Null)
+            Assert.That(lDialogs.Seen(0), Does.Contain("Name?"))
+        End Using
+    End Sub
+
+    <Test()> _
+    Public Sub DateBoxCompletesTypedDigitsAndTakesTheCalendarsDate()
+        Dim lForm As New Form
+        Dim lBox As New TextBoxEx With {.InputMode = TextBoxEx.eInputmode.eim_Date}
+        lForm.Controls.Add(lBox)
+        lForm.Show()
+
+        lBox.Text = "010226"
+        Assert.That(lBox.DateValue, Iz.EqualTo(New Date(2026, 1, 2)))
+
+        Dim lPick As Action(Of Form) = _
+            Sub(f)
+                Dim lCalendar As MonthCalendar = f.Controls.OfType(Of MonthCalendar).Single()
+                Dim lDay As New Date(2026, 3, 4)
+                lCalendar.SetDate(lDay)
+                GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                    .Invoke(lCalendar, {New DateRangeEventArgs(lDay, lDay)})
+            End Sub
+        Using lDialogs As New Dialogs(lPick)
+            lBox.Focus()
+            Dim lKeys As New KeyEventArgs(Keys.F3)
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lBox, {lKeys})
+        End Using
+        Assert.That(lBox.Text, Iz.EqualTo(New Date(2026, 3, 4).ToShortDateString()))
+        Assert.That(lBox.UserAction, Iz.True)
+        lForm.Dispose()
+    End Sub
+
+End Class
