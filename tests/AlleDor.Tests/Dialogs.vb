@@ -35,6 +35,16 @@ Public Class Dialogs
         Next
     End Sub
 
+    ''' <summary>
+    ''' An answer for a file dialog: types the path as the file name and accepts it.
+    ''' </summary>
+    Public Shared Function File(ByVal pPath As String) As Action(Of Form)
+        Return Sub(f)
+                   AllControls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = pPath
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
     Private Shared Function AllControls(ByVal pParent As Control) As IEnumerable(Of Control)
         Return pParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function

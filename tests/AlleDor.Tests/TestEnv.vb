@@ -36,6 +36,25 @@ Public Module TestEnv
     End Function
 
     ''' <summary>
+    ''' Types into a box as a user does, then leaves it for the entry list.
+    ''' </summary>
+    Public Sub TypeInto(ByVal pMain As frmMain, ByVal pBox As Control, ByVal pText As String)
+        pBox.Focus()
+        Dim lBox As TextBoxBase = If(TypeOf pBox Is RichTextBoxEx, CType(pBox, RichTextBoxEx).editRichTextBox, CType(pBox, TextBoxBase))
+        lBox.SelectAll()
+        lBox.SelectedText = pText
+        pMain.lstEntries.Focus()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' The entry texts the list shows.
+    ''' </summary>
+    Public Function Entries(ByVal pMain As frmMain) As List(Of String)
+        Return pMain.lstEntries.Items.Cast(Of Object).Select(Function(i) pMain.lstEntries.GetItemText(i)).ToList()
+    End Function
+
+    ''' <summary>
     ''' Reads a private field of the program's objects.
     ''' </summary>
     Public Function Field(ByVal pObject As Object, ByVal pName As String) As Object
