@@ -840,6 +840,8 @@ Partial Public Class frmMain
             txReferenceEntryTL.RichText = lDRow.Item("ReferenceEntryTL").ToString
 
             Me.ShowCurrentRowState()
+            ' The web window follows the languages of the entry now shown.
+            If (Not mFrmSInternet Is Nothing) Then mFrmSInternet.DoUpdate()
 
         Catch ex As Exception
             ShowErr(ex)

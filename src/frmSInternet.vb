@@ -114,6 +114,8 @@ Partial Public Class frmSInternet
         'Steuerelement hinzufügen
         Me.Controls.AddRange(mLabels)
         mFrmSettings = New FormSettings(Me)
+        ' Filled at once, as a window that opens without being activated shows no sites otherwise.
+        DoUpdate()
     End Sub
 
     Private Sub LinkClicked(sender As System.Object, _

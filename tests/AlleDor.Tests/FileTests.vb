@@ -183,10 +183,7 @@ Public Class FileTests
     <Test()> _
     Public Sub StatusBarShowsTimeVersionFileAndCount()
         Dim lMain As frmMain = TestEnv.StartMain()
-        Dim lUntil As Date = Now.AddSeconds(5)
-        While lMain.LabelCount.Text <> "1" AndAlso Now < lUntil
-            Application.DoEvents()
-        End While
+        TestEnv.WaitFor(Function() lMain.LabelCount.Text = "1")
         Assert.That(lMain.LabelCount.Text, Iz.EqualTo("1"))
         Assert.That(lMain.LabelDateTime.Text, Does.StartWith(Now.ToShortDateString()))
         Assert.That(lMain.LabelProgVersion.Text, Iz.EqualTo(Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString()))

@@ -36,6 +36,17 @@ Public Module TestEnv
     End Function
 
     ''' <summary>
+    ''' Lets the window system work until the condition holds, five seconds at the most.
+    ''' </summary>
+    Public Sub WaitFor(ByVal pCondition As Func(Of Boolean))
+        Dim lUntil As Date = Now.AddSeconds(5)
+        While Not pCondition() AndAlso Now < lUntil
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
     ''' Types into a box as a user does, then leaves it for the entry list.
     ''' </summary>
     Public Sub TypeInto(ByVal pMain As frmMain, ByVal pBox As Control, ByVal pText As String)
