@@ -764,7 +764,8 @@ Partial Public Class frmMain
     Private Function HasClipBoardData() As Boolean
         Dim lDO As IDataObject = Clipboard.GetDataObject()
 
-        If (lDO.GetDataPresent("AlleDor.Record")) Then Return True
+        ' An empty clipboard gives no data object under Mono.
+        If (lDO IsNot Nothing AndAlso lDO.GetDataPresent("AlleDor.Record")) Then Return True
         Return False
     End Function
 

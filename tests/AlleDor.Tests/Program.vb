@@ -20,8 +20,11 @@ Public Module Program
         Dim lPattern As String = Environment.GetEnvironmentVariable("TEST_FILTER")
         If Not String.IsNullOrEmpty(lPattern) Then lFilter = TestFilter.FromXml(TNode.FromXml("<filter><test re=""1"">" & lPattern & "</test></filter>"))
         Dim lResult As ITestResult = lRunner.Run(New Listener(Console.Out), lFilter)
+        TestEnv.Reset()
         Console.WriteLine("{0} passed, {1} failed", lResult.PassCount, lResult.FailCount)
-        Return If(lResult.FailCount = 0 AndAlso lResult.PassCount > 0, 0, 1)
+        ' Ends at once, so that no window left over from a test is torn down after the count.
+        Environment.Exit(If(lResult.FailCount = 0 AndAlso lResult.PassCount > 0, 0, 1))
+        Return 1
     End Function
 
     ''' <summary>

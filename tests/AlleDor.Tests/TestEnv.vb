@@ -14,7 +14,7 @@ Public Module TestEnv
     End Property
 
     Public Sub Reset()
-        For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             lForm.Dispose()
         Next
         AlleDor.GlobalData.gMainForm = Nothing
@@ -53,7 +53,12 @@ Public Module TestEnv
         pBox.Focus()
         Dim lBox As TextBoxBase = If(TypeOf pBox Is RichTextBoxEx, CType(pBox, RichTextBoxEx).editRichTextBox, CType(pBox, TextBoxBase))
         lBox.SelectAll()
-        lBox.SelectedText = pText
+        lBox.SelectedText = ""
+        For Each lChar As Char In pText
+            Dim lKey As New KeyPressEventArgs(lChar)
+            Invoke(pBox, "OnKeyPress", lKey)
+            lBox.SelectedText = lKey.KeyChar
+        Next
         pMain.lstEntries.Focus()
         Application.DoEvents()
     End Sub
@@ -74,6 +79,18 @@ Public Module TestEnv
 
     Public Function NewGlossary() As Glossary
         Return New Glossary()
+    End Function
+
+    ''' <summary>
+    ''' Calls a protected or private method of the program's objects, as the window system or a
+    ''' handler would.
+    ''' </summary>
+    Public Function Invoke(ByVal pObject As Object, ByVal pName As String, ByVal ParamArray pArgs() As Object) As Object
+        Dim lType As Type = pObject.GetType()
+        While lType.GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) Is Nothing
+            lType = lType.BaseType
+        End While
+        Return lType.GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(pObject, pArgs)
     End Function
 
     Public Function Query(ByVal pSQL As String) As DataTable

@@ -1,0 +1,196 @@
+Imports System.ComponentModel
+
+<TestFixture()> _
+Public Class EntryTests
+
+    Private mMain As frmMain
+
+    <SetUp()> _
+    Public Sub SetUp()
+        TestEnv.Reset()
+        mMain = TestEnv.StartMain()
+    End Sub
+
+    Private Function Current() As DataRow
+        Return CType(TestEnv.Field(mMain, "CurrentRow"), DataRow)
+    End Function
+
+    Private Sub AddEntries(ByVal ParamArray pEntries() As String)
+        For lI As Integer = 0 To pEntries.Length - 1
+            If lI > 0 Then mMain.btNewEntry.PerformClick()
+            TestEnv.TypeInto(mMain, mMain.txEntry, pEntries(lI))
+        Next
+    End Sub
+
+    <Test()> _
+    Public Sub NewEntryTakesTheLanguagesAndDomainsOfTheLast()
+        TestEnv.TypeInto(mMain, mMain.txSLID, "en")
+        TestEnv.TypeInto(mMain, mMain.txSLIDS, "us")
+        TestEnv.TypeInto(mMain, mMain.txTLID, "de")
+        TestEnv.TypeInto(mMain, mMain.txDomainSL, "law")
+        mMain.btNewEntry.PerformClick()
+
+        Assert.That(mMain.lstEntries.Items.Count, Iz.EqualTo(2))
+        Assert.That({mMain.txEntry.Text, mMain.txSLID.Text, mMain.txSLIDS.Text, mMain.txTLID.Text, mMain.txDomainSL.Text}, _
+                    Iz.EqualTo({"", "EN", "US", "DE", "law"}))
+
+        TestEnv.TypeInto(mMain, mMain.txSLIDS, "")
+        mMain.tsItemAdd.PerformClick()
+        Assert.That({mMain.txSLID.Text, mMain.txSLIDS.Text}, Iz.EqualTo({"EN", ""}))
+    End Sub
+
+    <Test()> _
+    Public Sub EditingWritesTheEntryAndSetsItInWork()
+        TestEnv.TypeInto(mMain, mMain.txEntry, "house")
+        Assert.That(mMain.cmdState.Text, Iz.EqualTo("New"))
+        TestEnv.TypeInto(mMain, mMain.txTranslation, "Haus")
+        TestEnv.TypeInto(mMain, mMain.txDefinitionSL, "a building")
+
+        Assert.That(TestEnv.Entries(mMain), Iz.EqualTo({"house"}))
+        Assert.That(mMain.cmdState.Text, Iz.EqualTo("In work"))
+        Assert.That(Current()("State"), Iz.EqualTo(2))
+        Assert.That(Current()("DefinitionSL").ToString(), Does.StartWith("{\rtf").And.Contains("a building"))
+    End Sub
+
+    <Test()> _
+    Public Sub EditWindowWritesBackOnOKOnly()
+        Dim lEdit As Func(Of String, Action(Of Form)) = _
+            Function(pButton) Sub(f)
+                                  With CType(f, frmEditRT)
+                                      .RichTextBoxEx1.editRichTextBox.Text = "from the window"
+                                      If pButton = "OK" Then .cmdOK.PerformClick() Else .cmdCancel.PerformClick()
+                                  End With
+                              End Sub
+        Using lDialogs As New Dialogs(lEdit("Cancel"), lEdit("OK"))
+            TestEnv.Invoke(mMain.txContextSL.editRichTextBox, "OnDoubleClick", EventArgs.Empty)
+            Assert.That(mMain.txContextSL.Text, Iz.Empty)
+            TestEnv.Invoke(mMain.txContextSL.editRichTextBox, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Assert.That(mMain.txContextSL.Text.Trim(), Iz.EqualTo("from the window"))
+        Assert.That(Current()("ContextSL").ToString(), Does.Contain("from the window"))
+    End Sub
+
+    <Test()> _
+    Public Sub PageDownAndPageUpBrowseTheList()
+        AddEntries("a", "b", "c")
+        mMain.lstEntries.SelectedIndex = 0
+        Assert.That(mMain.txEntry.Text, Iz.EqualTo("a"))
+        TestEnv.Invoke(mMain, "OnKeyDown", New KeyEventArgs(Keys.PageDown))
+        Assert.That(mMain.txEntry.Text, Iz.EqualTo("b"))
+        TestEnv.Invoke(mMain, "OnKeyDown", New KeyEventArgs(Keys.PageUp))
+        TestEnv.Invoke(mMain, "OnKeyDown", New KeyEventArgs(Keys.PageUp))
+        Assert.That(mMain.txEntry.Text, Iz.EqualTo("a"))
+    End Sub
+
+    <Test()> _
+    Public Sub DeleteSelectsTheNeighbourAndTheLastLeavesAnEmptyEntry()
+        AddEntries("a", "b")
+        mMain.lstEntries.SelectedIndex = 1
+        Using lDialogs As New Dialogs("No", "Yes", "Yes")
+            mMain.btDeleteEntry.PerformClick()
+            Assert.That(TestEnv.Entries(mMain), Iz.EqualTo({"a", "b"}))
+            mMain.btDeleteEntry.PerformClick()
+            Assert.That(mMain.txEntry.Text, Iz.EqualTo("a"))
+            mMain.tsItemDelete.PerformClick()
+            Assert.That(lDialogs.Seen(0), Iz.EqualTo("Delete the entry?"))
+        End Using
+        Assert.That(TestEnv.Entries(mMain), Iz.EqualTo({""}))
+    End Sub
+
+    <Test()> _
+    Public Sub StateButtonCyclesAndTheStateMenuShowsAndSetsIt()
+        TestEnv.TypeInto(mMain, mMain.txEntry, "x")
+        TestEnv.TypeInto(mMain, mMain.txTranslation, "y")
+        Dim lTexts As New List(Of String)
+        For lI As Integer = 1 To 3
+            mMain.cmdState.PerformClick()
+            lTexts.Add(mMain.cmdState.Text)
+        Next
+        Assert.That(lTexts, Iz.EqualTo({"Done", "Stopped", "In work"}))
+
+        mMain.tsItemState.ShowDropDown()
+        Assert.That({mMain.InWorkToolStripMenuItem.Checked, mMain.DoneToolStripMenuItem.Checked, mMain.StopToolStripMenuItem.Checked}, _
+                    Iz.EqualTo({True, False, False}))
+        mMain.DoneToolStripMenuItem.PerformClick()
+        Assert.That(mMain.cmdState.Text, Iz.EqualTo("Done"))
+        Assert.That(Current()("State"), Iz.EqualTo(3))
+    End Sub
+
+    <Test()> _
+    Public Sub CopiedEntryIsPastedOnceAsANewEntryInWork()
+        TestEnv.TypeInto(mMain, mMain.txEntry, "copy me")
+        mMain.DoneToolStripMenuItem.PerformClick()
+        Assert.That(TestEnv.Invoke(mMain, "HasClipBoardData"), Iz.False)
+        mMain.tsCopyItem.PerformClick()
+        Assert.That(TestEnv.Invoke(mMain, "HasClipBoardData"), Iz.True)
+
+        mMain.tsPasteItem.PerformClick()
+        Assert.That(TestEnv.Entries(mMain), Iz.EqualTo({"copy me", "copy me"}))
+        Assert.That(mMain.lstEntries.SelectedIndex, Iz.EqualTo(1))
+        Assert.That(Current()("State"), Iz.EqualTo(2))
+        Assert.That(TestEnv.Invoke(mMain, "HasClipBoardData"), Iz.False)
+    End Sub
+
+    <Test()> _
+    Public Sub ContextMenuActsOnTheBox()
+        mMain.txGrammarSL.SetText("hello world")
+        Dim lMenu As ContextMenuStrip = mMain.txGrammarSL.ContextMenuStrip
+        ' A right click names the box as the menu's source, then shows the menu.
+        Dim lRightClick As Action = Sub()
+                                        TestEnv.Invoke(lMenu, "SetSourceControl", mMain.txGrammarSL)
+                                        lMenu.Show(mMain.txGrammarSL, New Drawing.Point(1, 1))
+                                        Application.DoEvents()
+                                    End Sub
+        lRightClick()
+        lMenu.Items("mnSelectAll").PerformClick()
+        Assert.That(mMain.txGrammarSL.SelectedText, Iz.EqualTo("hello world"))
+        lRightClick()
+        lMenu.Items("mnDeleteAll").PerformClick()
+        Assert.That(mMain.txGrammarSL.Text, Iz.Empty)
+        lMenu.Close()
+    End Sub
+
+    <Test()> _
+    Public Sub WindowsComeBackAtTheirPlace()
+        mMain.SetBounds(40, 50, 900, 700)
+        mMain.tsSearchInet.PerformClick()
+        Dim lWeb As frmSInternet = Application.OpenForms.OfType(Of frmSInternet).Single()
+        lWeb.SetBounds(100, 120, 300, 400)
+        Application.DoEvents()
+        Using lDialogs As New Dialogs("Yes")
+            mMain.Close()
+        End Using
+
+        mMain = TestEnv.StartMain()
+        Assert.That(mMain.Bounds.Location, Iz.EqualTo(New Drawing.Point(40, 50)))
+        mMain.tsSearchInet.PerformClick()
+        lWeb = Application.OpenForms.OfType(Of frmSInternet).Single()
+        Assert.That(lWeb.Bounds, Iz.EqualTo(New Drawing.Rectangle(100, 120, 300, 400)))
+    End Sub
+
+    <Test()> _
+    Public Sub DateNumberAndCaseModesCheckTheInput()
+        Dim lBox As New TextBoxEx With {.InputMode = TextBoxEx.eInputmode.eim_PositiveInteger}
+        Dim lValidate As Func(Of String, Boolean) = _
+            Function(pText)
+                lBox.Text = pText
+                lBox.UserAction = True
+                Dim lArgs As New CancelEventArgs()
+                TestEnv.Invoke(lBox, "OnValidating", lArgs)
+                Return Not lArgs.Cancel
+            End Function
+        Assert.That({lValidate("12"), lValidate("3.5"), lValidate("-1"), lValidate("abc")}, Iz.EqualTo({True, False, False, False}))
+        lBox.Text = "0"
+        Assert.That(lBox.Text, Iz.Empty)
+
+        lBox.InputMode = TextBoxEx.eInputmode.eim_Time
+        lBox.Text = "9"
+        Assert.That(lBox.Text, Iz.EqualTo(New Date(2000, 1, 1, 9, 0, 0).ToShortTimeString()))
+
+        lBox.InputMode = TextBoxEx.eInputmode.eim_TextUCase
+        Dim lKey As New KeyPressEventArgs("x"c)
+        TestEnv.Invoke(lBox, "OnKeyPress", lKey)
+        Assert.That(lKey.KeyChar, Iz.EqualTo("X"c))
+    End Sub
+
+End Class
