@@ -20,7 +20,8 @@ Public Class Dialogs
     End Sub
 
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-        For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+        ' The newest modal window is the one on top.
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If Not lForm.Modal OrElse Not lForm.Visible Then Continue For
             Dim lMessage As Object = lForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(lForm)
             Seen.Add(If(lMessage, String.Join(" ", New Control() {lForm}.Concat(AllControls(lForm)).Select(Function(c) c.Text))).ToString())

@@ -151,6 +151,41 @@ Public Class EntryTests
     End Sub
 
     <Test()> _
+    Public Sub OptionsShowAndStoreTheSettings()
+        Dim lShown As New List(Of Boolean)
+        Dim lNever As Action(Of Form) = _
+            Sub(f)
+                With CType(f, frmOptions)
+                    lShown.AddRange({.RadioButtonEx1.Checked, .CheckBoxEx1.Checked, .CheckBoxEx2.Checked})
+                    ' The stored default font, Arial, need not be installed here.
+                    If .ComboBoxEx1.SelectedItem Is Nothing Then .ComboBoxEx1.SelectedIndex = 0
+                    .RadioButtonEx2.Checked = True
+                    .CheckBoxEx1.Checked = False
+                    .OkSaveCancel1.cmdOK.PerformClick()
+                End With
+            End Sub
+        Using lDialogs As New Dialogs(lNever)
+            mMain.tsSettings.PerformClick()
+        End Using
+        Assert.That(lShown, Iz.EqualTo({True, True, True}))
+        Assert.That(gGlossary.Settings.MLTBShowFormatingToolbar, Iz.EqualTo(Settings.eMLTBShowFormatingToolbar.No))
+        Assert.That(mMain.txComment.SupportKeyShortCuts, Iz.False)
+        Assert.That(New Settings(gGlossary.RegKeyBase).MLTBSupportKeyShortCuts, Iz.False)
+
+        Dim lChangeAndClose As Action(Of Form) = _
+            Sub(f)
+                CType(f, frmOptions).CheckBoxEx3.Checked = False
+                f.BeginInvoke(New Action(AddressOf f.Close))
+            End Sub
+        Dim lLeave As Action(Of Form) = Sub(f) CType(f, frmOptions).OkSaveCancel1.cmdCancel.PerformClick()
+        Using lDialogs As New Dialogs(lChangeAndClose, "Cancel", lLeave)
+            mMain.tsSettings.PerformClick()
+            Assert.That(lDialogs.Seen(1), Iz.EqualTo("The settings have been changed. Save them?"))
+        End Using
+        Assert.That(gGlossary.Settings.ConfirmDelete, Iz.True)
+    End Sub
+
+    <Test()> _
     Public Sub WindowsComeBackAtTheirPlace()
         mMain.SetBounds(40, 50, 900, 700)
         mMain.tsSearchInet.PerformClick()
