@@ -71,6 +71,18 @@ Public Class EntryTests
     End Sub
 
     <Test()> _
+    Public Sub FormattingToolbarFormatsTheSelection()
+        Dim lBox As RichTextBoxEx = mMain.txComment
+        lBox.ShowFormattingToolbar = True
+        Application.DoEvents()
+        TestEnv.TypeInto(mMain, lBox, "word")
+        lBox.editRichTextBox.SelectAll()
+        CType(TestEnv.Field(lBox, "_btnBold"), ToolStripButton).PerformClick()
+        Assert.That(lBox.editRichTextBox.SelectionFont.Bold, Iz.True)
+        Assert.That(lBox.RichText, Does.Contain("\b"))
+    End Sub
+
+    <Test()> _
     Public Sub PageDownAndPageUpBrowseTheList()
         AddEntries("a", "b", "c")
         mMain.lstEntries.SelectedIndex = 0
