@@ -137,7 +137,7 @@ Partial Public Class frmMain
             gMainForm = Me
             mFormSettings = New FormSettings
             mFormSettings.HandledForm = Me
-            mFormSettings.RestorePos()
+            mFormSettings.RestoreAll()
 
             InitGUI()
 

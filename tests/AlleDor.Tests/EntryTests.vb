@@ -83,6 +83,15 @@ Public Class EntryTests
     End Sub
 
     <Test()> _
+    Public Sub DoubleClickOnTheCommentCopiesItAsHtml()
+        TestEnv.TypeInto(mMain, mMain.txComment, "a note")
+        Using lDialogs As New Dialogs(CType(Sub(f) CType(f, frmEditRT).cmdCancel.PerformClick(), Action(Of Form)))
+            TestEnv.Invoke(mMain.txComment.editRichTextBox, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Assert.That(Clipboard.GetText(), Does.Contain("a note").And.Contains("<"))
+    End Sub
+
+    <Test()> _
     Public Sub PageDownAndPageUpBrowseTheList()
         AddEntries("a", "b", "c")
         mMain.lstEntries.SelectedIndex = 0
@@ -209,7 +218,7 @@ Public Class EntryTests
         End Using
 
         mMain = TestEnv.StartMain()
-        Assert.That(mMain.Bounds.Location, Iz.EqualTo(New Drawing.Point(40, 50)))
+        Assert.That(mMain.Bounds, Iz.EqualTo(New Drawing.Rectangle(40, 50, 900, 700)))
         mMain.tsSearchInet.PerformClick()
         lWeb = Application.OpenForms.OfType(Of frmSInternet).Single()
         Assert.That(lWeb.Bounds, Iz.EqualTo(New Drawing.Rectangle(100, 120, 300, 400)))
