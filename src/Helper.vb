@@ -738,8 +738,8 @@ Public Class Helper
     ''' <returns>Zu verkürzender Text, oder originaler Wert</returns>
     ''' <remarks></remarks>
     Public Shared Function PathShorten(ByVal Path As String, ByVal Length As Integer, ByVal TextFont As System.Drawing.Font) As String
-        'Höhstklassigen Pfad bereitstellen
-        Dim Folders() As String = Split(Path, "\")
+        'Höhstklassigen Pfad bereitstellen (unter Mono trennt auch "/" die Ordner)
+        Dim Folders() As String = Split(Path.Replace("/", "\"), "\")
         'ResultString generieren
         Dim Result As New System.Text.StringBuilder(Path.Length)
         'Höchsten Ordner speichern

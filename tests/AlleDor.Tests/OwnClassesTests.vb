@@ -38,6 +38,7 @@ Public Class OwnClassesTests
         lMain = TestEnv.StartMain()
         Assert.That(gGlossary.DataBaseName, Iz.EqualTo(lFirst))
         Assert.That(RecentFiles(lMain), Iz.EqualTo({lFirst, lSecond}))
+        Assert.That(lMain.TSMRU1.Text, Does.StartWith("&1 ").And.EndWith("First.GL3"))
 
         lMain.TSMRU2.PerformClick()
         Assert.That(gGlossary.DataBaseName, Iz.EqualTo(lSecond))
