@@ -5,9 +5,9 @@ Public Class frmInputbox
     Inherits frmTemplate
 
     Private lbPrompt As New Label
-    Private WithEvents txValue As New TextBox
-    Private WithEvents cmdOK As New Button
-    Private WithEvents cmdCancel As New Button
+    Private txValue As New TextBox
+    Private cmdOK As New Button
+    Private cmdCancel As New Button
 
     Public Sub New()
         lbPrompt.SetBounds(12, 12, 316, 40)
