@@ -484,6 +484,8 @@ Partial Public Class TextBoxEx
 	End Function
 
 	Public Sub New()
+		' Mono's TextBox brings a ContextMenu of its own, which shows before the ContextMenuStrip.
+		ContextMenu = Nothing
 		ContextMenuStrip = ContextMenuTB.AutoVerbMenu()
 	End Sub
 

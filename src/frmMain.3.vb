@@ -411,6 +411,9 @@ Partial Public Class frmMain
                 ' Without inserts the rows already match the file. AcceptChanges resets their
                 ' state so the next GetChanges sees only later edits.
                 Me.DataTable.AcceptChanges()
+                ' Mono's ListBox loses its selection when AcceptChanges refills it (Windows keeps
+                ' it), so the entry on screen is selected again.
+                Me.lstEntries.SelectedValue = Me.CurrentRow("ID")
             End If
             Me.IsDirty = False
             lTable.Dispose()
@@ -557,6 +560,9 @@ Partial Public Class frmMain
             Me.lstEntries.DisplayMember = "Entry"
             Me.lstEntries.ValueMember = "ID"
             Me.lstEntries.DataSource = Me.DataTable
+            ' Mono's ListBox does not repaint a row of its data source that was added or edited
+            ' (Windows does), so a changed row repaints the list.
+            AddHandler DataTable.RowChanged, Sub() lstEntries.Invalidate()
             ' An empty file still gets one blank entry, so CurrentRow is set before the
             ' defaults below are read from it.
             If Me.DataTable.Rows.Count = 0 Then

@@ -118,6 +118,44 @@ Public Class EntryTests
         Assert.That(TestEnv.Entries(mMain), Iz.EqualTo({""}))
     End Sub
 
+    ''' <summary>
+    ''' What the first two rows of the list show on the screen, as PNG bytes.
+    ''' </summary>
+    Private Function ListOnScreen() As Byte()
+        For lI As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
+        Dim lRect As Drawing.Rectangle = mMain.lstEntries.RectangleToScreen(Drawing.Rectangle.Union(mMain.lstEntries.GetItemRectangle(0), mMain.lstEntries.GetItemRectangle(1)))
+        Using lBitmap As New Drawing.Bitmap(lRect.Width, lRect.Height), lStream As New MemoryStream
+            Drawing.Graphics.FromImage(lBitmap).CopyFromScreen(lRect.Location, Drawing.Point.Empty, lRect.Size)
+            lBitmap.Save(lStream, Drawing.Imaging.ImageFormat.Png)
+            Return lStream.ToArray()
+        End Using
+    End Function
+
+    <Test()> _
+    Public Sub ListShowsNewAndEditedEntriesAtOnce()
+        AddEntries("Zebra", "Maus")
+        Dim lShown As Byte() = ListOnScreen()
+        mMain.lstEntries.Refresh()
+        Assert.That(lShown, Iz.EqualTo(ListOnScreen()))
+    End Sub
+
+    <Test()> _
+    Public Sub DeleteAfterSaveRemovesTheEntryOnScreen()
+        AddEntries("a", "b", "c")
+        mMain.tbSave.PerformClick()
+        mMain.lstEntries.SelectedIndex = 1
+        TestEnv.TypeInto(mMain, mMain.txTranslation, "x")
+        mMain.tbSave.PerformClick()
+        Using lDialogs As New Dialogs("Yes")
+            mMain.tsItemDelete.PerformClick()
+        End Using
+        mMain.tbSave.PerformClick()
+        Assert.That(TestEnv.Query("SELECT [Entry] FROM [Terminology] ORDER BY [Entry]").Rows.Cast(Of DataRow).Select(Function(r) r(0)), Iz.EqualTo({"a", "c"}))
+    End Sub
+
     <Test()> _
     Public Sub StateButtonCyclesAndTheStateMenuShowsAndSetsIt()
         TestEnv.TypeInto(mMain, mMain.txEntry, "x")
@@ -156,13 +194,15 @@ Public Class EntryTests
     Public Sub ContextMenuActsOnTheBox()
         mMain.txGrammarSL.SetText("hello world")
         Dim lMenu As ContextMenuStrip = mMain.txGrammarSL.ContextMenuStrip
-        ' A right click names the box as the menu's source, then shows the menu.
+        ' Mono's own menu of a text box (its getter hides it) would come first and wait for the user.
+        Assert.That(GetType(Control).GetField("context_menu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(mMain.txGrammarSL), Iz.Null)
+        ' A right click is the window message that asks the box for its context menu.
         Dim lRightClick As Action = Sub()
-                                        TestEnv.Invoke(lMenu, "SetSourceControl", mMain.txGrammarSL)
-                                        lMenu.Show(mMain.txGrammarSL, New Drawing.Point(1, 1))
+                                        TestEnv.Invoke(mMain.txGrammarSL, "WndProc", Message.Create(mMain.txGrammarSL.Handle, &H7B, IntPtr.Zero, New IntPtr(-1)))
                                         Application.DoEvents()
                                     End Sub
         lRightClick()
+        Assert.That(lMenu.Visible, Iz.True)
         lMenu.Items("mnSelectAll").PerformClick()
         Assert.That(mMain.txGrammarSL.SelectedText, Iz.EqualTo("hello world"))
         lRightClick()
