@@ -125,7 +125,7 @@ Public Class Glossary
                 Dim dName As String = My.Application.CommandLineArgs.Item(0)
 
                 If Not dName.StartsWith("/") Then
-                    mDataBaseName = dName
+                    mDataBaseName = IO.Path.GetFullPath(dName)
 
                     StoreDataBaseName()
                 End If
@@ -202,6 +202,7 @@ Public Class Glossary
             Try
 
                 mDataBaseName = cDataName
+                StoreDataBaseName()
                 OpenDataBase()
 
             Catch ex2 As Exception

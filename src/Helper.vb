@@ -55,11 +55,29 @@ Public Class Helper
             If cc.Length > 0 Then
                 strMail = strMail & "&Cc=" & cc
             End If
-            ' Process.Start hands the mailto URI to whichever program Windows has registered for
+            ' ShellOpen hands the mailto URI to whichever program the system has registered for
             ' that scheme; no mail is sent from here.
-            Process.Start(strMail)
+            ShellOpen(strMail)
         Catch ex As Exception
             ex.Source = mClassName & "SendMail(), " & ex.Source
+            Throw ex
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Hands an address (web page, mailto:) or a file to the program the system has for it.
+    ''' </summary>
+    Public Shared Sub ShellOpen(ByVal pAddress As String)
+        Try
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+                Process.Start(pAddress)
+            Else
+                ' Mono finds xdg-open for Process.Start(address) but never starts it, so xdg-open is
+                ' started here, with the address quoted as its one argument.
+                Process.Start(New ProcessStartInfo("xdg-open", """" & pAddress.Replace("\", "\\").Replace("""", "\""") & """") With {.UseShellExecute = False})
+            End If
+        Catch ex As Exception
+            ex.Source = mClassName & "ShellOpen(), " & ex.Source
             Throw ex
         End Try
     End Sub

@@ -65,7 +65,7 @@ Public Class frmEditRT
         Try
             ' Links open with the shell's default handler. A failure is shown to the user instead
             ' of leaving this handler.
-            System.Diagnostics.Process.Start(e.LinkText)
+            Helper.ShellOpen(e.LinkText)
         Catch ex As Exception
             Helper.ShowErr(ex)
         End Try

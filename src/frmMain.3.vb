@@ -313,7 +313,7 @@ Partial Public Class frmMain
 
     Private Sub tsHomePage_Click(sender As System.Object, e As System.EventArgs) Handles tsHomePage.Click
         Try
-            Process.Start(SupportWeb)
+            ShellOpen(SupportWeb)
         Catch ex As Exception
             ShowErr(ex)
         End Try
@@ -353,6 +353,9 @@ Partial Public Class frmMain
             Try
                 For Each lRow As DataRow In lChangeTable.Rows
                     If lRow.RowState = DataRowState.Deleted Then
+                        ' A deleted row has nothing to remove from a file that Save as writes
+                        ' afresh.
+                        If pSaveAll Then Continue For
                         ' A deleted row keeps only its original values, so the ID must be read
                         ' through DataRowVersion.Original.
                         lDRow = lTable.Record(lRow(0, DataRowVersion.Original))

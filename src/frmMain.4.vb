@@ -396,7 +396,7 @@ Partial Public Class frmMain
 
     Private Sub RTLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs)
         Try
-            Process.Start(e.LinkText)
+            ShellOpen(e.LinkText)
         Catch ex As Exception
             ShowErr(ex)
         End Try
@@ -486,7 +486,7 @@ Partial Public Class frmMain
 #Region "Buy Software Code"
     Private Sub cmdBuySoftware_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuySoftware.Click
         Try
-            Process.Start("http://www.shareit.com/product.html?productid=PRODUCT_ID")
+            ShellOpen("http://www.shareit.com/product.html?productid=PRODUCT_ID")
         Catch ex As Exception
             ShowErr(ex)
         End Try
@@ -544,7 +544,7 @@ Partial Public Class frmMain
         Try
             ' The help file is chosen by UI language; for example, a language ID of EN gives
             ' Glossary_EN.CHM in the program folder.
-            Process.Start(Application.StartupPath + "\Glossary_" + gGlossary.Localisation.LanguageID + ".CHM")
+            ShellOpen(Application.StartupPath + "\Glossary_" + gGlossary.Localisation.LanguageID + ".CHM")
         Catch ex As Exception
             ShowErr(ex)
         End Try

@@ -127,7 +127,7 @@ Partial Public Class frmSInternet
             If Not tLink Is Nothing Then
                 Dim tBrowser As String = gGlossary.WWWSearcher.FullURL(tLink, _
                          gMainForm.txEntry.Text, gMainForm.txSLID.Text, gMainForm.txTLID.Text)
-                Process.Start(tBrowser)
+                ShellOpen(tBrowser)
             End If
         Catch ex As Exception
             ShowErr(ex)

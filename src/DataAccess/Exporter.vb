@@ -358,10 +358,9 @@ Namespace DataAccess
         Private Function NormalizeForCSV(ByVal pInData As String) As String
             Dim DoDelim As Boolean = False
 
-            ' A field is wrapped in quotes if it contains CR LF, the delimiter or a quote, and
-            ' inner quotes are doubled. For example, a"b becomes "a""b". Only the CR LF pair
-            ' triggers quoting.
-            If pInData.Contains(ControlChars.CrLf) OrElse pInData.Contains(FieldDelimiter) Then
+            ' A field is wrapped in quotes if it contains a line break (CR LF or LF alone), the
+            ' delimiter or a quote, and inner quotes are doubled. For example, a"b becomes "a""b".
+            If pInData.Contains(ControlChars.Lf) OrElse pInData.Contains(FieldDelimiter) Then
                 DoDelim = True
             End If
             If pInData.Contains(Quote) Then
@@ -377,12 +376,13 @@ Namespace DataAccess
             Dim DoDelim As Boolean = False
 
             ' Backslashes are doubled first, so the \r\n inserted next is not doubled again. For
-            ' example, C:\a becomes C:\\a, and a CR LF pair becomes the four characters \r\n.
+            ' example, C:\a becomes C:\\a, and a line break, CR LF or LF alone, becomes the four
+            ' characters \r\n.
             If pInData.Contains("\") Then
                 pInData = Replace(pInData, "\", "\\")
             End If
-            If pInData.Contains(ControlChars.CrLf) Then
-                pInData = Replace(pInData, ControlChars.CrLf, "\r\n")
+            If pInData.Contains(ControlChars.Lf) Then
+                pInData = Replace(Replace(pInData, ControlChars.CrLf, ControlChars.Lf), ControlChars.Lf, "\r\n")
             End If
             If pInData.Contains(Quote) Then
                 pInData = Replace(pInData, Quote, Quote & Quote)

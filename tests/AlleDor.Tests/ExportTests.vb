@@ -85,6 +85,17 @@ Public Class ExportTests
     End Sub
 
     <Test()> _
+    Public Sub ClearedRichTextKeepsEachEntryInOneRecord()
+        Dim lCSV As New FileIO.TextFieldParser(New StringReader(Export(eExportType.CSV, eRTFFormat.Clear))) With {.Delimiters = {","}}
+        Dim lRecords As New List(Of String())
+        While Not lCSV.EndOfData
+            lRecords.Add(lCSV.ReadFields())
+        End While
+        Assert.That(lRecords.Select(Function(r) r(1)), Iz.EqualTo({"Entry", "alpha", "gamma"}))
+        Assert.That(Export(eExportType.TXT, eRTFFormat.Clear).Trim().Split(ControlChars.Lf).Length, Iz.EqualTo(3))
+    End Sub
+
+    <Test()> _
     Public Sub AnswerNoToEntriesInWorkExportsNothing()
         Using lDialogs As New Dialogs("No")
             GetType(frmMain).GetMethod("Export", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mMain, Nothing)

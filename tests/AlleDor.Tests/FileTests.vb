@@ -104,16 +104,24 @@ Public Class FileTests
         End Using
         Assert.That(gGlossary.DataBaseName, Iz.EqualTo(lMissing))
         Assert.That(TestEnv.Query("SELECT [Database] FROM [Version]").Rows(0)(0), Iz.EqualTo("AlleDor"))
+        Assert.That(Registry.CurrentUser.OpenSubKey("software\dorrelin\glossary").GetValue("DataBase"), Iz.EqualTo(lMissing))
     End Sub
 
     <Test()> _
-    Public Sub SaveAsWritesEveryEntryIntoTheNewFile()
+    Public Sub SaveAsWritesTheEntriesOnScreenIntoTheNewFile()
         Dim lMain As frmMain = TestEnv.StartMain()
         Dim lOld As String = gGlossary.DataBaseName
+        TestEnv.TypeInto(lMain, lMain.txEntry, "zero")
+        lMain.btNewEntry.PerformClick()
         TestEnv.TypeInto(lMain, lMain.txEntry, "one")
         lMain.btNewEntry.PerformClick()
         TestEnv.TypeInto(lMain, lMain.txEntry, "two")
         lMain.tbSave.PerformClick()
+        ' The deleted entry has the ID that the new file gives the first entry of the list.
+        lMain.lstEntries.SelectedIndex = 2
+        Using lDialogs As New Dialogs("Yes")
+            lMain.btDeleteEntry.PerformClick()
+        End Using
 
         Dim lNew As String = Path.Combine(TestEnv.DefaultFolder, "Copy.GL3")
         Using lDialogs As New Dialogs(Dialogs.File(lNew))
@@ -124,7 +132,7 @@ Public Class FileTests
         Assert.That(TestEnv.Query("SELECT [Entry] FROM [Terminology] ORDER BY [Entry]").Rows.Count, Iz.EqualTo(2))
 
         lMain.LoadData(lOld)
-        Assert.That(TestEnv.Query("SELECT [Entry] FROM [Terminology]").Rows.Count, Iz.EqualTo(2))
+        Assert.That(TestEnv.Query("SELECT [Entry] FROM [Terminology]").Rows.Count, Iz.EqualTo(3))
     End Sub
 
     <Test()> _
@@ -167,7 +175,8 @@ Public Class FileTests
         lKey.SetValue("DataBase", "")
         lKey.Flush()
 
-        ' A path that starts with "/" counts as a switch, so the file is named from its folder.
+        ' A path that starts with "/" counts as a switch, so the file is named from its folder;
+        ' its full path is stored.
         Dim lStart As New ProcessStartInfo("mono", String.Format("""{0}"" Argument.GL3 /v /exit", Path.Combine(Application.StartupPath, "AlleDor.exe")))
         lStart.WorkingDirectory = TestEnv.DefaultFolder
         lStart.UseShellExecute = False
@@ -177,7 +186,7 @@ Public Class FileTests
         Assert.That(File.ReadAllText(Path.Combine(TestEnv.DefaultFolder, "Version")).Trim(), Iz.EqualTo(GetType(Glossary).Assembly.GetName().Version.ToString()))
         ' The program ran in a process of its own: its registry is read from Mono's file.
         Dim lValues As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), ".mono", "registry", "CurrentUser", "software", "dorrelin", "glossary", "values.xml")
-        Assert.That(File.ReadAllText(lValues), Does.Contain(">Argument.GL3<"))
+        Assert.That(File.ReadAllText(lValues), Does.Contain(">" & lFile & "<"))
     End Sub
 
     <Test()> _
