@@ -563,9 +563,6 @@ Partial Public Class frmMain
             Me.lstEntries.DisplayMember = "Entry"
             Me.lstEntries.ValueMember = "ID"
             Me.lstEntries.DataSource = Me.DataTable
-            ' Mono's ListBox does not repaint a row of its data source that was added or edited
-            ' (Windows does), so a changed row repaints the list.
-            AddHandler DataTable.RowChanged, Sub() lstEntries.Invalidate()
             ' An empty file still gets one blank entry, so CurrentRow is set before the
             ' defaults below are read from it.
             If Me.DataTable.Rows.Count = 0 Then
@@ -781,6 +778,9 @@ Partial Public Class frmMain
 
     Protected Overridable Sub DataTable_RowChanged(sender As Object, e As DataRowChangeEventArgs) Handles DataTable.RowChanged
         Me.IsDirty = True
+        ' Mono's ListBox does not repaint a row of its data source that was added or edited
+        ' (Windows does), so a changed row repaints the bound list.
+        lstEntries.Invalidate()
     End Sub
 
     Protected Overridable Sub DataTable_RowDeleted(sender As Object, e As DataRowChangeEventArgs) Handles DataTable.RowDeleted

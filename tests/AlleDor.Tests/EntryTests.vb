@@ -15,13 +15,6 @@ Public Class EntryTests
         Return CType(TestEnv.Field(mMain, "CurrentRow"), DataRow)
     End Function
 
-    Private Sub AddEntries(ByVal ParamArray pEntries() As String)
-        For lI As Integer = 0 To pEntries.Length - 1
-            If lI > 0 Then mMain.btNewEntry.PerformClick()
-            TestEnv.TypeInto(mMain, mMain.txEntry, pEntries(lI))
-        Next
-    End Sub
-
     <Test()> _
     Public Sub NewEntryTakesTheLanguagesAndDomainsOfTheLast()
         TestEnv.TypeInto(mMain, mMain.txSLID, "en")
@@ -93,7 +86,7 @@ Public Class EntryTests
 
     <Test()> _
     Public Sub PageDownAndPageUpBrowseTheList()
-        AddEntries("a", "b", "c")
+        TestEnv.AddEntries(mMain, "a", "b", "c")
         mMain.lstEntries.SelectedIndex = 0
         Assert.That(mMain.txEntry.Text, Iz.EqualTo("a"))
         TestEnv.Invoke(mMain, "OnKeyDown", New KeyEventArgs(Keys.PageDown))
@@ -105,7 +98,7 @@ Public Class EntryTests
 
     <Test()> _
     Public Sub DeleteSelectsTheNeighbourAndTheLastLeavesAnEmptyEntry()
-        AddEntries("a", "b")
+        TestEnv.AddEntries(mMain, "a", "b")
         mMain.lstEntries.SelectedIndex = 1
         Using lDialogs As New Dialogs("No", "Yes", "Yes")
             mMain.btDeleteEntry.PerformClick()
@@ -136,7 +129,7 @@ Public Class EntryTests
 
     <Test()> _
     Public Sub ListShowsNewAndEditedEntriesAtOnce()
-        AddEntries("Zebra", "Maus")
+        TestEnv.AddEntries(mMain, "Zebra", "Maus")
         Dim lShown As Byte() = ListOnScreen()
         mMain.lstEntries.Refresh()
         Assert.That(lShown, Iz.EqualTo(ListOnScreen()))
@@ -144,7 +137,7 @@ Public Class EntryTests
 
     <Test()> _
     Public Sub DeleteAfterSaveRemovesTheEntryOnScreen()
-        AddEntries("a", "b", "c")
+        TestEnv.AddEntries(mMain, "a", "b", "c")
         mMain.tbSave.PerformClick()
         mMain.lstEntries.SelectedIndex = 1
         TestEnv.TypeInto(mMain, mMain.txTranslation, "x")

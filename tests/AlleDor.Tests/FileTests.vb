@@ -16,9 +16,7 @@ Public Class FileTests
     <Test()> _
     Public Sub SaveWritesNewChangedAndDeletedEntries()
         Dim lMain As frmMain = TestEnv.StartMain()
-        TestEnv.TypeInto(lMain, lMain.txEntry, "house")
-        lMain.btNewEntry.PerformClick()
-        TestEnv.TypeInto(lMain, lMain.txEntry, "tree")
+        TestEnv.AddEntries(lMain, "house", "tree")
         lMain.tbSave.PerformClick()
         Assert.That(lMain.IsDirty, Iz.False)
 
@@ -111,11 +109,7 @@ Public Class FileTests
     Public Sub SaveAsWritesTheEntriesOnScreenIntoTheNewFile()
         Dim lMain As frmMain = TestEnv.StartMain()
         Dim lOld As String = gGlossary.DataBaseName
-        TestEnv.TypeInto(lMain, lMain.txEntry, "zero")
-        lMain.btNewEntry.PerformClick()
-        TestEnv.TypeInto(lMain, lMain.txEntry, "one")
-        lMain.btNewEntry.PerformClick()
-        TestEnv.TypeInto(lMain, lMain.txEntry, "two")
+        TestEnv.AddEntries(lMain, "zero", "one", "two")
         lMain.tbSave.PerformClick()
         ' The deleted entry has the ID that the new file gives the first entry of the list.
         lMain.lstEntries.SelectedIndex = 2

@@ -64,6 +64,16 @@ Public Module TestEnv
     End Sub
 
     ''' <summary>
+    ''' Types each text into the entry box of a new entry (the first into the entry on screen).
+    ''' </summary>
+    Public Sub AddEntries(ByVal pMain As frmMain, ByVal ParamArray pEntries() As String)
+        For lI As Integer = 0 To pEntries.Length - 1
+            If lI > 0 Then pMain.btNewEntry.PerformClick()
+            TypeInto(pMain, pMain.txEntry, pEntries(lI))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The entry texts the list shows.
     ''' </summary>
     Public Function Entries(ByVal pMain As frmMain) As List(Of String)
