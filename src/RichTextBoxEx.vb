@@ -326,6 +326,17 @@ Public Function ToHTML() As String
        InitializeComponent()
 
        ' Add any initialization after the InitializeComponent() call.
+       ' Mono's print preview only writes "do print here" for its Print button (the button
+       ' tagged 0) and leaves its preview controller on the document, so there the document is
+       ' printed from here, through a standard controller.
+       If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+           AddHandler PrintPreviewDialog1.Controls.OfType(Of ToolBar).First().ButtonClick,
+               Sub(s, e)
+                   If Not Equals(e.Button.Tag, 0) Then Return
+                   PrintDocument1.PrintController = New StandardPrintController
+                   PrintDocument1.Print()
+               End Sub
+       End If
        'Font Name
        For Each f As FontFamily In FontFamily.Families
            Me.cmbFontName.Items.Add(f.Name)
@@ -743,6 +754,16 @@ Public Function ToHTML() As String
    ''' of the first character that did not fit, so the next page starts there.
    ''' </summary>
    Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As Integer
+       If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+           ' Mono's RichTextBox does not answer EM_FORMATRANGE (SendMessage returns 0, so every
+           ' page had more to come) and cannot draw RTF onto a page: there the text is printed
+           ' plain, in the box's font, as far as it fits into the margins.
+           Dim lText As String = editRichTextBox.Text.Substring(charFrom, charTo - charFrom)
+           Dim lFitted, lLines As Integer
+           e.Graphics.MeasureString(lText, editRichTextBox.Font, e.MarginBounds.Size, StringFormat.GenericDefault, lFitted, lLines)
+           e.Graphics.DrawString(lText.Substring(0, lFitted), editRichTextBox.Font, Brushes.Black, e.MarginBounds)
+           Return charFrom + lFitted
+       End If
        'Calculate the area to render and print
        Dim rectToPrint As RECT
        rectToPrint.Top = CType((e.MarginBounds.Top * AnInch), Integer)

@@ -544,7 +544,7 @@ Partial Public Class frmMain
         Try
             ' The help file is chosen by UI language; for example, a language ID of EN gives
             ' Glossary_EN.CHM in the program folder.
-            ShellOpen(Application.StartupPath + "\Glossary_" + gGlossary.Localisation.LanguageID + ".CHM")
+            ShellOpen(IO.Path.Combine(Application.StartupPath, "Glossary_" + gGlossary.Localisation.LanguageID + ".CHM"))
         Catch ex As Exception
             ShowErr(ex)
         End Try

@@ -68,7 +68,17 @@ Public Class frmTemplate
         mMemoryImage = New Bitmap(lwidth, lheight)
 
         'Draw the form and copy the screen image to mMemoryImage
-        Me.DrawToBitmap(mMemoryImage, Rectangle.FromLTRB(0, 0, lwidth, lheight))
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Me.DrawToBitmap(mMemoryImage, Rectangle.FromLTRB(0, 0, lwidth, lheight))
+        Else
+            ' Mono's DrawToBitmap draws only the form's background, not its controls, so there the
+            ' picture is copied from the screen, as far as the window is on it (X copies no region
+            ' past the screen's edge).
+            Dim lShown As Rectangle = Rectangle.Intersect(Me.Bounds, SystemInformation.VirtualScreen)
+            Using lGraphics As Graphics = Graphics.FromImage(mMemoryImage)
+                lGraphics.CopyFromScreen(lShown.Location, New Point(lShown.X - Me.Left, lShown.Y - Me.Top), lShown.Size)
+            End Using
+        End If
     End Sub
 
     Public Overridable Sub HardCopy()

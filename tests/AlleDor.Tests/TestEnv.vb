@@ -36,10 +36,10 @@ Public Module TestEnv
     End Function
 
     ''' <summary>
-    ''' Lets the window system work until the condition holds, five seconds at the most.
+    ''' Lets the window system work until the condition holds, five seconds (or pSeconds) at the most.
     ''' </summary>
-    Public Sub WaitFor(ByVal pCondition As Func(Of Boolean))
-        Dim lUntil As Date = Now.AddSeconds(5)
+    Public Sub WaitFor(ByVal pCondition As Func(Of Boolean), Optional ByVal pSeconds As Integer = 5)
+        Dim lUntil As Date = Now.AddSeconds(pSeconds)
         While Not pCondition() AndAlso Now < lUntil
             Application.DoEvents()
             Threading.Thread.Sleep(10)
@@ -101,6 +101,30 @@ Public Module TestEnv
             lType = lType.BaseType
         End While
         Return lType.GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(pObject, pArgs)
+    End Function
+
+    ''' <summary>
+    ''' Runs the action with a logging xdg-open first on PATH, standing for the system's handler,
+    ''' and returns what it was handed, a line an argument; the action shows no dialog.
+    ''' </summary>
+    Public Function HandedToSystem(ByVal pAction As Action) As String
+        Dim lFolder As String = Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "bin")).FullName
+        Dim lLog As String = Path.Combine(lFolder, "xdg-open.log")
+        File.Delete(lLog)
+        File.WriteAllText(Path.Combine(lFolder, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> '" & lLog & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(lFolder, "xdg-open")).WaitForExit()
+        Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", lFolder & ":" & lPath)
+        Try
+            Using lDialogs As New Dialogs("OK")
+                pAction()
+                WaitFor(Function() File.Exists(lLog))
+                Assert.That(lDialogs.Seen, Iz.Empty)
+            End Using
+            Return File.ReadAllText(lLog)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", lPath)
+        End Try
     End Function
 
     Public Function Query(ByVal pSQL As String) As DataTable

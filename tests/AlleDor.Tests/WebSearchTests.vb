@@ -58,29 +58,14 @@ Public Class WebSearchTests
 
     <Test()> _
     Public Sub SiteClickHandsTheFilledURLToTheSystem()
-        ' A logging xdg-open first on PATH stands for the system's handler.
-        Dim lFolder As String = Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "bin")).FullName
-        Dim lLog As String = Path.Combine(lFolder, "xdg-open.log")
-        File.WriteAllText(Path.Combine(lFolder, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> '" & lLog & "'" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(lFolder, "xdg-open")).WaitForExit()
-        Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", lFolder & ":" & lPath)
-        Try
-            Dim lMain As frmMain = TestEnv.StartMain()
-            TestEnv.TypeInto(lMain, lMain.txEntry, "ice cream")
-            TestEnv.TypeInto(lMain, lMain.txSLID, "EN")
-            TestEnv.TypeInto(lMain, lMain.txTLID, "DE")
-            lMain.tsSearchInet.PerformClick()
-            Dim lLink As LinkLabel = Application.OpenForms.OfType(Of frmSInternet).Single().Controls.OfType(Of LinkLabel).First(Function(l) l.Text = "LEO")
-            Using lDialogs As New Dialogs("OK")
-                TestEnv.Invoke(lLink, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(lLink.Links(0)))
-                TestEnv.WaitFor(Function() File.Exists(lLog))
-                Assert.That(lDialogs.Seen, Iz.Empty)
-            End Using
-            Assert.That(File.ReadAllText(lLog), Iz.EqualTo("https://dict.leo.org/?search=ice+cream" & vbLf))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", lPath)
-        End Try
+        Dim lMain As frmMain = TestEnv.StartMain()
+        TestEnv.TypeInto(lMain, lMain.txEntry, "ice cream")
+        TestEnv.TypeInto(lMain, lMain.txSLID, "EN")
+        TestEnv.TypeInto(lMain, lMain.txTLID, "DE")
+        lMain.tsSearchInet.PerformClick()
+        Dim lLink As LinkLabel = Application.OpenForms.OfType(Of frmSInternet).Single().Controls.OfType(Of LinkLabel).First(Function(l) l.Text = "LEO")
+        Assert.That(TestEnv.HandedToSystem(Sub() TestEnv.Invoke(lLink, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(lLink.Links(0)))), _
+                    Iz.EqualTo("https://dict.leo.org/?search=ice+cream" & vbLf))
     End Sub
 
 End Class
