@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports System.Drawing.Printing
 
 ''' <summary>
 ''' Prints on the default printer, the CUPS PDF printer that .ci/run sets up, and reads its PDF back.
@@ -23,7 +22,7 @@ Public Class PrintTests
                                          End Using
                                      End Sub)
 
-        Dim lImages As String = Path.Combine(Path.GetTempPath(), "hardcopy")
+        Dim lImages As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "hardcopy")
         Run("pdfimages", "-png """ & lPdf & """ """ & lImages & """")
         Using lPicture As New Bitmap(lImages & "-000.png")
             Dim lFirst As Color = lPicture.GetPixel(0, 0)
