@@ -90,8 +90,8 @@ Public Class ComboBoxEx
         Set(ByVal Value As Boolean)
             If Value Then
                 ' The current style is saved before switching to Simple, so that clearing ReadOnly
-                ' can put it back.
-                mDropDownStyle = MyBase.DropDownStyle
+                ' can put it back; while already read-only, the base style is Simple and not saved.
+                If Not mReadonly Then mDropDownStyle = MyBase.DropDownStyle
                 MyBase.DropDownStyle = ComboBoxStyle.Simple
                 MyBase.BackColor = SystemColors.ButtonFace
             Else
@@ -111,7 +111,8 @@ Public Class ComboBoxEx
             Return mDropDownStyle
         End Get
         Set(ByVal Value As ComboBoxStyle)
-            MyBase.DropDownStyle = Value
+            ' While read-only the box stays Simple, and clearing ReadOnly puts the new style on.
+            If Not mReadonly Then MyBase.DropDownStyle = Value
             mDropDownStyle = Value
         End Set
     End Property
@@ -130,6 +131,11 @@ Public Class ComboBoxEx
         End Set
     End Property
 
+
+    Public Sub New()
+        ' The base box starts as DropDown; this one starts with the style its DefaultValue names.
+        MyBase.DropDownStyle = ComboBoxStyle.DropDownList
+    End Sub
 
     Private Sub ComboBoxEx_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' Read-only is enforced by swallowing keys, because a Simple combo box would otherwise
@@ -215,7 +221,7 @@ Public Class ComboBoxEx
         If IsNumeric(Value) Then
             SetIndex(CInt(Value) + Offset)
         Else
-            SelectedIndex = 0
+            If Me.Items.Count > 0 Then SelectedIndex = 0
             UserAction = False
         End If
     End Sub

@@ -79,7 +79,7 @@ Module ContextMenuTB
 
     Private Sub mAutoVerbMenu_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) _
     Handles mAutoVerbMenu.ItemClicked
-        mTextBox = CType(CType(sender, ContextMenuStrip).SourceControl, TextBoxBase)
+        mTextBox = TryCast(CType(sender, ContextMenuStrip).SourceControl, TextBoxBase)
         ' When the menu was not opened from a text box, the active control of the form that has
         ' focus is used instead. For RichTextBoxEx, its inner editRichTextBox is used.
         If mTextBox Is Nothing Then
@@ -98,8 +98,10 @@ Module ContextMenuTB
 
     Private Sub mAutoVerbMenu_Opened(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mAutoVerbMenu.Opened
         ' Enabled states are worked out again each time the menu opens, from the current
-        ' selection, clipboard and writability.
-        mTextBox = CType(mAutoVerbMenu.SourceControl, TextBoxBase)
+        ' selection, clipboard and writability. Shown without a text box as its source, the menu
+        ' keeps its items, and a click then acts on the focused box (ItemClicked).
+        mTextBox = TryCast(mAutoVerbMenu.SourceControl, TextBoxBase)
+        If mTextBox Is Nothing Then Exit Sub
 
         mnUndo.Enabled = mTextBox.CanUndo
         If mTextBox.SelectedText.Length > 0 Then
@@ -115,9 +117,7 @@ Module ContextMenuTB
         ' Boxes that are disabled or read-only get no editing items. Copy and select all still
         ' follow the selection and text length.
         If IsWritable() Then
-            If Clipboard.ContainsText Then
-                mnPaste.Enabled = True
-            End If
+            mnPaste.Enabled = Clipboard.ContainsText
             mnDeleteAll.Enabled = (mTextBox.TextLength > 0)
 
         Else
@@ -198,8 +198,11 @@ Module ContextMenuTB
         End If
     End Sub
 
+    ''' <summary>
+    ''' Like Copy, Select all also works on a read-only box.
+    ''' </summary>
     Private Sub mnSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnSelectAll.Click
-        If IsWritable() Then
+        If mTextBox IsNot Nothing Then
             mTextBox.SelectAll()
         End If
     End Sub

@@ -69,6 +69,7 @@ Public Class Export2Word
                     .Visible = True
                     .ActiveWindow.Close(False)
                 End With
+                File.Delete(zDeleteMe)
             Next
 
             ' Aufräumen
@@ -80,6 +81,8 @@ Public Class Export2Word
                 .Visible = True
             End With
         Catch ex As Exception
+            ' The worker Word is not left running hidden after an error.
+            If mWord IsNot Nothing Then mWord.Quit()
             Helper.ShowErr(ex)
         Finally
             ' Only mWord is released here, and mWordExp stays open.

@@ -326,6 +326,7 @@ Public Class Glossary
 
             cmd.CommandText = strSQL
             cmd.ExecuteNonQuery()
+            cmd.Dispose()
 
             ' write some information to database
             Dim tbVersion As New dbTable("Version")
@@ -346,6 +347,10 @@ Public Class Glossary
             DBHelper.CloseConnection()
 
         Catch ex As Exception
+            ' A failed statement leaves no command, transaction or connection open behind it.
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If DBHelper.TransactionActive Then DBHelper.TransActionRollBack()
+            DBHelper.CloseConnection()
             ex.Source = mClassName & ".CreateDataBase" & "." & ex.Source
             Throw ex
         End Try
@@ -393,6 +398,7 @@ Public Class Glossary
 
                 frm = New frmChooseLanguage()
                 frm.ShowDialog(gMainForm)
+                frm.Dispose()
                 frm = Nothing
 
                 '   be sure that all lables are written after changing language
@@ -401,6 +407,7 @@ Public Class Glossary
             Else
                 frm = New frmChooseLanguage()
                 frm.ShowDialog()
+                frm.Dispose()
                 frm = Nothing
 
             End If
@@ -493,7 +500,7 @@ Public Class Glossary
 
         Catch ex As Exception
             regKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
-            regKey.DeleteValue("DataBase")
+            regKey.DeleteValue("DataBase", False)
 
             ex.Source = mClassName & "OpenDataBase" & "." & ex.Source
 
@@ -547,7 +554,7 @@ Public Class Glossary
         Catch ex As Exception
 
             regKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
-            regKey.DeleteValue("DataBase")
+            regKey.DeleteValue("DataBase", False)
 
             ex.Source = mClassName & "InitRTM." & ex.Source
 

@@ -49,11 +49,12 @@ Public Class Helper
             If Body.Length > 0 Then
                 'Zeilenumbrueche umwandeln
                 Body = Replace(Body, vbCrLf, "%0D%0A")
-                strMail = strMail & "&Body=" & Body
+                ' The first part of the query starts with "?", every further one with "&".
+                strMail = strMail & If(strMail.Contains("?"), "&", "?") & "Body=" & Body
             End If
             'Ist eine CC Adresse vorhanden, anhaengen
             If cc.Length > 0 Then
-                strMail = strMail & "&Cc=" & cc
+                strMail = strMail & If(strMail.Contains("?"), "&", "?") & "Cc=" & cc
             End If
             ' ShellOpen hands the mailto URI to whichever program the system has registered for
             ' that scheme; no mail is sent from here.
@@ -78,7 +79,7 @@ Public Class Helper
             End If
         Catch ex As Exception
             ex.Source = mClassName & "ShellOpen(), " & ex.Source
-            Throw ex
+            Throw
         End Try
     End Sub
 
@@ -93,7 +94,7 @@ Public Class Helper
     Public Shared ReadOnly Property SupportWeb() As String
         Get
             Dim Result As String
-            Result = "http:\\www.vendor.example"
+            Result = "http://www.vendor.example"
             SupportWeb = Result
         End Get
     End Property
@@ -461,9 +462,10 @@ Public Class Helper
         ' The time part of pDate is dropped, e.g. 3 May 17:45 is compared as 3 May 00:00.
         pDate = pDate.Date
 
-        ' Both bounds are inclusive: a pDate equal to the start or the end is in range.
-        If CDate(pDateStart) <= pDate AndAlso _
-            CDate(pDateEnd) >= pDate Then
+        ' Both bounds are inclusive and count by their day too: a pDate on the start's or the
+        ' end's day is in range.
+        If CDate(pDateStart).Date <= pDate AndAlso _
+            CDate(pDateEnd).Date >= pDate Then
             Return True
         End If
 
@@ -555,9 +557,8 @@ Public Class Helper
         If IsDBNull(pDate) Then Return DBNull.Value
 
 
-        ' The date's own time is kept and the time of day added. 3 May 00:00 with 14:30 gives 3
-        ' May 14:30, while 3 May 08:00 with 14:30 gives 3 May 22:30.
-        Return CDate(pDate) + CDate(pTime).TimeOfDay
+        ' The time of day replaces the date's own time: 3 May 08:00 with 14:30 gives 3 May 14:30.
+        Return CDate(pDate).Date + CDate(pTime).TimeOfDay
 
     End Function
 

@@ -14,21 +14,23 @@ Public Class RTFHelper
   Private mProgress As iProgress = Nothing
 
   ''' <summary>
-  ''' Replaces every RTF cell with its plain text in place. Progress is reported every tenth column,
+  ''' Replaces every RTF cell with its plain text in place. Progress is reported every tenth row,
   ''' and a False from SetValue stops at once, leaving rows already done converted.
   ''' </summary>
   Public Sub ClearTable(ByVal pDT As DataTable)
     Dim lValue As DataRow
     Dim lItemArray() As Object
     Dim lCol As Integer
+    Dim lCount As Integer
 
     For Each lValue In pDT.Rows
+      lCount += 1
+      If lCount Mod 10 = 0 Then
+        If mProgress IsNot Nothing AndAlso Not mProgress.SetValue(lCount) Then Exit Sub
+      End If
       lItemArray = lValue.ItemArray 'der Zugriff über die DataTable ist extrem langsam, daher ItemArray verwenden. Dieses hat den rohen Wert, ohne DBNull als nothing.
       ' Starts at 1, so column 0 is never converted.
       For lCol = 1 To lItemArray.GetUpperBound(0)
-        If lCol Mod 10 = 0 Then
-          If mProgress IsNot Nothing AndAlso Not mProgress.SetValue(lCol) Then Exit Sub
-        End If
         ' A cell counts as RTF only if its text starts with "{\rtf", case ignored. DBNull gives an
         ' empty string and stays as it is.
         If lItemArray(lCol).ToString.ToLower.StartsWith("{\rtf") Then
@@ -110,7 +112,7 @@ Public Class RTFHelper
     lIdxSource = 0
     Do
       lIdxSource = mRTFBox.Text.IndexOf("://", lIdxSource, StringComparison.CurrentCultureIgnoreCase)
-      If lIdxSource > 0 Then
+      If lIdxSource >= 0 Then
         Dim lStartIdx, lEndIdx As Integer
         Dim lLinkAdresse, lStr As String
         Dim lIdxTest As Integer
@@ -135,7 +137,7 @@ Public Class RTFHelper
           If lStr2 <> ")" AndAlso lStr2 <> "." AndAlso lStr2 <> "," AndAlso lStr2 <> ";" Then Continue For
           If lIdxTest >= mRTFBox.Text.Length - 1 Then Continue For
           lStr2 = mRTFBox.Text.Substring(lIdxTest + 1, 1)
-          If lStr2 <> " " AndAlso lStr2 <> vbLf AndAlso lStr2 <> ".""," AndAlso lStr2 <> "," AndAlso lStr2 <> ")" Then Continue For
+          If lStr2 <> " " AndAlso lStr2 <> vbLf AndAlso lStr2 <> """" AndAlso lStr2 <> "," AndAlso lStr2 <> ")" Then Continue For
           lEndIdx = lIdxTest - 1
           Exit For
         Next
@@ -170,17 +172,16 @@ Public Class RTFHelper
       lFont = .FontFamily.Name
       lSize = .Size
     End With
-    ' Colors are written as KnownColor names, so only colors made from a known color give a CSS
-    ' color name.
+    ' Colors are written as HTML colors: a known color by its name, any other as #RRGGBB.
     With lBuilder
       .Append("<span style=" & Chr(34) & "font-family: ")
       .Append(lFont)
       .Append("; font-size: ")
       .Append(lSize.ToString)
       .Append("pt; color: ")
-      .Append(lColor.ToKnownColor.ToString)
+      .Append(ColorTranslator.ToHtml(lColor))
       .Append("; background-color: ")
-      .Append(lBackColor.ToKnownColor.ToString)
+      .Append(ColorTranslator.ToHtml(lBackColor))
       .Append(Chr(34) & ">")
     End With
     'Alignment immer angeben!!!
@@ -223,9 +224,9 @@ Public Class RTFHelper
             .Append("; font-size: ")
             .Append(lSize.ToString)
             .Append("pt; color: ")
-            .Append(lColor.ToKnownColor.ToString)
+            .Append(ColorTranslator.ToHtml(lColor))
             .Append("; background-color: ")
-            .Append(lBackColor.ToKnownColor.ToString)
+            .Append(ColorTranslator.ToHtml(lBackColor))
             .Append(Chr(34) & ">")
           End With
         End If

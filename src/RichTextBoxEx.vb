@@ -233,10 +233,11 @@ Public Property RichText() As String
                        editRichTextBox.Rtf = Value
                    Catch ex As ArgumentException
                        ' Assigning Rtf throws ArgumentException for anything that is not valid
-                       ' RTF. The string is then inserted as plain text at the selection, in the
-                       ' default font and size.
+                       ' RTF. The string then replaces the text as plain text, in the default
+                       ' font and size.
                        cmbFontName.SelectedItem = DefaultFontName
                        cmbFontSize.Text = DefaultFontSize.ToString
+                       Me.Text = ""
                        ChangeFont()
                        editRichTextBox.SelectedText = Value
                    End Try
@@ -313,6 +314,10 @@ Public Function ToHTML() As String
    ''' the same culture. For example, 10.5 is written as "10,5" under a German culture.
    ''' </summary>
    Private m_DefaultFontSize As Single = 12.0F                                 'Standard Font-Grüße
+   ''' <summary>
+   ''' True while the font boxes are set from code, so their change handlers apply nothing.
+   ''' </summary>
+   Private mGUIUpdating As Boolean = False
 
 #End Region
 
@@ -342,9 +347,12 @@ Public Function ToHTML() As String
            Me.cmbFontName.Items.Add(f.Name)
        Next
        ' If the default font is not installed, the name box stays unselected and ChangeFont makes
-       ' no change.
+       ' no change. Setting the defaults is no change by the user.
+       mGUIUpdating = True
        cmbFontName.SelectedItem = m_DefaultFontName
        cmbFontSize.Text = m_DefaultFontSize.ToString
+       mGUIUpdating = False
+       ChangeFont()
 
        '-----------------------------------------------------------
        'Texte Rendern
@@ -387,6 +395,7 @@ Public Function ToHTML() As String
 
    'Events
    Private Sub cmbFontName_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbFontName.SelectedIndexChanged
+       If mGUIUpdating Then Exit Sub
        ChangeFont()
        RaiseEvent TextChanged(editRichTextBox, e)
    End Sub
@@ -417,6 +426,7 @@ Public Function ToHTML() As String
 
    Private Sub btnCenter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCenter.Click
        editRichTextBox.SelectionAlignment = HorizontalAlignment.Center
+       RaiseEvent TextChanged(editRichTextBox, e)
    End Sub
 
    Private Sub btnUnderline_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUnderline.Click
@@ -473,14 +483,14 @@ Public Function ToHTML() As String
    End Sub
 
    Private Sub editRichTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles editRichTextBox.KeyDown
-       ' Shortcuts act only with Ctrl held alone. Combinations with Shift or Alt go straight to
-       ' the inner box.
+       ' Shortcuts act only with Ctrl held alone, and Ctrl+Shift+L. Other combinations with Shift
+       ' or Alt go straight to the inner box.
        If e.Control Then
            If Not e.Alt Then
-               If Not e.Shift Then
+               If Not e.Shift OrElse e.KeyCode = Keys.L Then
                    If m_BolSupportKeyShortCuts = True Then ' do nothing if we do not have support
-                       ' e.Handled is never set, so the inner box still processes each key after
-                       ' the toolbar action.
+                       ' A key that runs a toolbar action is marked handled, so the inner box does
+                       ' not run its own shortcut for it as well.
                        Select Case (e.KeyCode)
                            Case Keys.B ' CTRL-B
                                btnBold_Click(sender, e)
@@ -501,6 +511,7 @@ Public Function ToHTML() As String
                            Case Else
                                Return
                        End Select
+                       e.Handled = True
                    End If ' m_bolSupportKeyShortCuts
                End If 'def Control+shift+alt
            End If 'def Control+shift
@@ -527,9 +538,10 @@ Public Function ToHTML() As String
        ' SelectionFont is Nothing when the selection spans several fonts, and both boxes are then
        ' cleared.
        If Not editRichTextBox.SelectionFont Is Nothing Then
+           ' The boxes only show the selection's font here: while they are set, their change
+           ' handlers apply nothing to the text.
+           mGUIUpdating = True
            Try
-               ' Changing these boxes raises their own change handlers, which apply the font and
-               ' size back to the selection through ChangeFont.
                cmbFontName.SelectedItem = editRichTextBox.SelectionFont.Name
            Catch
                cmbFontName.SelectedIndex = -1
@@ -539,6 +551,7 @@ Public Function ToHTML() As String
            Catch
                cmbFontSize.SelectedIndex = -1
            End Try
+           mGUIUpdating = False
        Else
            cmbFontName.SelectedIndex = -1
            cmbFontSize.SelectedIndex = -1
@@ -562,36 +575,39 @@ Public Function ToHTML() As String
                Dim i As Integer
                Dim newStyle As FontStyle
                ' Repainting is suppressed while the selection jumps from character to character.
-               ' Passing a handle of zero below releases the lock.
+               ' Passing a handle of zero in the Finally block releases the lock, also after an
+               ' error.
                LockWindowUpdate(editRichTextBox.Handle)
-
-               editRichTextBox.SelectionStart = st
-               editRichTextBox.SelectionLength = 1
-               ' The first character decides the direction: if it already has fs, fs is cleared
-               ' across the range, otherwise it is set. For example, "aB" with only B bold
-               ' becomes bold on both characters.
-               If (editRichTextBox.SelectionFont.Style And fs) = fs Then onoff = False Else onoff = True
-               For i = st To st + len - 1
-                   editRichTextBox.SelectionStart = i
+               Try
+                   editRichTextBox.SelectionStart = st
                    editRichTextBox.SelectionLength = 1
-                   newStyle = editRichTextBox.SelectionFont.Style
-                   If onoff = False Then
-                       If (newStyle And fs) = fs Then newStyle = newStyle Xor fs
-                   Else
-                       If (newStyle And fs) <> fs Then newStyle = newStyle Xor fs
-                   End If
-                   editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, newStyle)
-                   If onoff = True Then
-                       editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, editRichTextBox.SelectionFont.Style Or fs)
-                   Else
-                       editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, editRichTextBox.SelectionFont.Style And Not fs)
-                   End If
-               Next
-               ' Restores the user's original selection after the per-character walk.
-               editRichTextBox.SelectionStart = st
-               editRichTextBox.SelectionLength = len
-               Dim noWindow As New IntPtr(0)                                   'Changed
-               LockWindowUpdate(noWindow)                                      'Changed
+                   ' The first character decides the direction: if it already has fs, fs is cleared
+                   ' across the range, otherwise it is set. For example, "aB" with only B bold
+                   ' becomes bold on both characters.
+                   If (editRichTextBox.SelectionFont.Style And fs) = fs Then onoff = False Else onoff = True
+                   For i = st To st + len - 1
+                       editRichTextBox.SelectionStart = i
+                       editRichTextBox.SelectionLength = 1
+                       newStyle = editRichTextBox.SelectionFont.Style
+                       If onoff = False Then
+                           If (newStyle And fs) = fs Then newStyle = newStyle Xor fs
+                       Else
+                           If (newStyle And fs) <> fs Then newStyle = newStyle Xor fs
+                       End If
+                       editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, newStyle)
+                       If onoff = True Then
+                           editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, editRichTextBox.SelectionFont.Style Or fs)
+                       Else
+                           editRichTextBox.SelectionFont = New Font(editRichTextBox.SelectionFont.Name, editRichTextBox.SelectionFont.Size, editRichTextBox.SelectionFont.Style And Not fs)
+                       End If
+                   Next
+                   ' Restores the user's original selection after the per-character walk.
+                   editRichTextBox.SelectionStart = st
+                   editRichTextBox.SelectionLength = len
+               Finally
+                   Dim noWindow As New IntPtr(0)                                   'Changed
+                   LockWindowUpdate(noWindow)                                      'Changed
+               End Try
            End If
        Catch ex As Exception
            Helper.ShowErr(ex)
@@ -704,7 +720,7 @@ Public Function ToHTML() As String
 
    Private Sub cmbFontSize_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbFontSize.TextChanged
        ' This runs on every keystroke. Typing 14 applies size 1 first, then 14.
-       If Not IsNumeric(cmbFontSize.Text) Then Exit Sub
+       If mGUIUpdating OrElse Not IsNumeric(cmbFontSize.Text) Then Exit Sub
        ChangeFont()
        RaiseEvent TextChanged(sender, e)
        Me.UserAction = True

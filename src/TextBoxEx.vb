@@ -181,8 +181,8 @@ Partial Public Class TextBoxEx
 		End Get
 		Set(val As Object)
 			' Goes through SetText, so the string is formatted for the input mode and UserAction
-			' is reset.
-			SetText(val.ToString)
+			' is reset. Nothing clears the box.
+			SetText(Convert.ToString(val))
 		End Set
 	End Property
 
@@ -382,6 +382,8 @@ Partial Public Class TextBoxEx
 			Else
 				Select Case InputMode
 					Case eInputmode.eim_Float, eInputmode.eim_Integer, eInputmode.eim_PositiveFloat, eInputmode.eim_PositiveInteger
+						' An empty box that allows null holds no number, so no bound applies.
+						If Text.Length = 0 AndAlso NullAllowed Then Exit Select
 						' An out-of-range number is replaced by the nearer bound and focus is
 						' held. Writing the text marks it as a user change again, so the bound
 						' itself is checked on the next attempt to leave.
@@ -407,9 +409,8 @@ Partial Public Class TextBoxEx
 
 	Public Function IntValue() As Integer
 		Dim n As Integer
-		' Only plain integer text parses. Text with decimals or group separators, such as a masked
-		' "1,000", returns 0.
-		Int32.TryParse(Text, n)
+		' The text is read as NumValue reads it, so a masked "1,000" or "3.00" gives its number.
+		Int32.TryParse(Text, Globalization.NumberStyles.Any, Nothing, n)
 		Return n
 	End Function
 

@@ -51,7 +51,7 @@ Public Class frmError
             ' The form and handler name are prefixed to Source so a failed send can be traced. The
             ' exception still propagates.
             ex.Source = Me.Name & ".cmdEMail(), " & ex.Source
-            Throw ex
+            Throw
         End Try
     End Sub
 

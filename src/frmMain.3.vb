@@ -125,7 +125,7 @@ Partial Public Class frmMain
             End Select
 
         Catch ex As Exception
-
+            ShowErr(ex)
         End Try
     End Sub
 
@@ -395,7 +395,7 @@ Partial Public Class frmMain
 
             Catch ex As Exception
                 AlleDor.DataAccess.DBHelper.TransActionRollBack()
-
+                lTable.Dispose()
                 Throw ex
             End Try
 
@@ -532,6 +532,7 @@ Partial Public Class frmMain
         Try
             Dim lAbout As New frmAbout
             lAbout.ShowDialog(Me)
+            lAbout.Dispose()
             lAbout = Nothing
         Catch ex As Exception
             ShowErr(ex)

@@ -349,6 +349,7 @@ Partial Public Class frmMain
             ' Cancelling exits before the export settings are stored, so the settings change only
             ' after OK.
             If (lFormExport.ShowDialog(Me) <> DialogResult.OK) Then Exit Sub
+            lFormExport.Dispose()
             lFormExport = Nothing
             Me.Refresh()
 
@@ -426,6 +427,7 @@ Partial Public Class frmMain
                 End If
             End If
 
+            lFrm.Dispose()
             lFrm = Nothing
         Catch ex As Exception
             ShowErr(ex)
@@ -556,6 +558,7 @@ Partial Public Class frmMain
         Try
             Dim lFrm As New frmOptions
             lFrm.ShowDialog()
+            lFrm.Dispose()
             lFrm = Nothing
             ' The boxes are reinitialised whether the options dialog was confirmed or cancelled.
             InitGUIMLTextboxes()

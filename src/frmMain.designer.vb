@@ -247,7 +247,8 @@ Partial Class frmMain
         '
         Me.tsFileExport.Image = My.Resources.Resources.documents_16
         Me.tsFileExport.Name = "tsFileExport"
-        Me.tsFileExport.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
+        Me.tsFileExport.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
         Me.tsFileExport.Size = New System.Drawing.Size(196, 22)
         Me.tsFileExport.Text = "E&xport"
         '

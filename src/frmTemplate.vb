@@ -102,7 +102,9 @@ Public Class frmTemplate
         'Handles the PrintPage event of the PrintDocument object
         Dim sHeader As String
         sHeader = Me.Text & "  " & Now.ToLongDateString & " " & Now.ToShortTimeString
-        e.Graphics.DrawString(sHeader, New Font("Arial", 10), Brushes.Black, 20, 20)
+        Using lFont As New Font("Arial", 10)
+            e.Graphics.DrawString(sHeader, lFont, Brushes.Black, 20, 20)
+        End Using
         ' The image is drawn at its own size, 100 units in from the page's top left corner, below
         ' the header drawn at 20,20.
         e.Graphics.DrawImage(mMemoryImage, 100, 100)

@@ -208,6 +208,7 @@ Public Class DBHelper
 				For Each str As String In mTempTables
 					DropTable(str)
 				Next
+				mTempTables.Clear()
 				mDBConnection.Close()
 				mDBConnection.Dispose()
 				mDBConnection = Nothing

@@ -347,7 +347,13 @@ Namespace DataAccess
                     Dim u As Integer
                     For u = 0 To mColCount - 1
                         mLine.Append("<TD>")
-                        mLine.Append(pDataRow(u).ToString)
+                        ' Cells that the HTML step of the RTF handling turned into HTML are
+                        ' written as they are; all others are encoded like the headers.
+                        If Me.RTFFormat = eRTFFormat.HTML Then
+                            mLine.Append(pDataRow(u).ToString)
+                        Else
+                            mLine.Append(HttpUtility.HtmlEncode(pDataRow(u).ToString))
+                        End If
                         mLine.Append("</TD>")
                     Next
                     mLine.Append("</TR>")
@@ -402,22 +408,27 @@ Namespace DataAccess
             Dim Adapter As Data.SQLite.SQLiteDataAdapter
             Dim DataTabel As DataTable
 
-            With sqliteConnection
-                .ConnectionString = "Data Source=TEST.Sqlite"
-                .Open()
-            End With
+            Try
+                With sqliteConnection
+                    .ConnectionString = "Data Source=TEST.Sqlite"
+                    .Open()
+                End With
 
-            Adapter = New Data.SQLite.SQLiteDataAdapter("SELECT * FROM [TableName]", sqliteConnection)
+                Adapter = New Data.SQLite.SQLiteDataAdapter("SELECT * FROM [TableName]", sqliteConnection)
 
-            DataTabel = New DataTable
-            With DataTabel
-                .TableName = "SQLiteTable"
-                .Locale = System.Globalization.CultureInfo.InvariantCulture
-            End With
+                DataTabel = New DataTable
+                With DataTabel
+                    .TableName = "SQLiteTable"
+                    .Locale = System.Globalization.CultureInfo.InvariantCulture
+                End With
 
-            Adapter.Fill(DataTabel)
+                Adapter.Fill(DataTabel)
 
-            DataTabel.WriteXml("C:\Test.XML", True)
+                DataTabel.WriteXml("C:\Test.XML", True)
+            Finally
+                If Adapter IsNot Nothing Then Adapter.Dispose()
+                sqliteConnection.Dispose()
+            End Try
         End Sub
 
     End Class

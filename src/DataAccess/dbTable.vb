@@ -63,11 +63,11 @@ Namespace DataAccess
         End Property
         Public Sub DeleteAll()
             Try
-                Dim lDBC As DbCommand = DBHelper.NewDBCommand
-                ' The table name is placed between brackets as it stands.
-                lDBC.CommandText = "DELETE FROM [" & mStrTableName & "]"
-                lDBC.ExecuteNonQuery()
-                lDBC = Nothing
+                Using lDBC As DbCommand = DBHelper.NewDBCommand
+                    ' The table name is placed between brackets as it stands.
+                    lDBC.CommandText = "DELETE FROM [" & mStrTableName & "]"
+                    lDBC.ExecuteNonQuery()
+                End Using
                 ' The local copy is cleared as well, so the current row no longer matches anything
                 ' in the database.
                 mTable.Clear()
@@ -250,7 +250,8 @@ Namespace DataAccess
                     Try
                         ' Rows.Add can reject the whole array. The fallback copies the values
                         ' column by column and tries the add after each one, ignoring null errors
-                        ' until the required columns are filled.
+                        ' until the required columns are filled; once added, the row takes the
+                        ' remaining columns in place.
                         mTable.Rows.Add(lValues)
                     Catch ex1 As Exception
                         Try
@@ -258,7 +259,7 @@ Namespace DataAccess
                             For lColumn = 0 To mTable.Columns.Count - 1
                                 lNewDataRow.Item(lColumn) = lValues(lColumn)
                                 Try
-                                    mTable.Rows.Add(lNewDataRow)
+                                    If lNewDataRow.RowState = DataRowState.Detached Then mTable.Rows.Add(lNewDataRow)
                                 Catch ex2 As NoNullAllowedException
                                 End Try
                             Next
@@ -437,10 +438,11 @@ Namespace DataAccess
         '*********************************************************************************
         Public Function Count() As Integer
             Try
-                Dim lDBC As DbCommand = DBHelper.NewDBCommand
-                ' COUNT(0) counts every row, including rows with null columns.
-                lDBC.CommandText = "SELECT COUNT(0) FROM [" & mStrTableName & "]"
-                Return CType(lDBC.ExecuteScalar, Integer)
+                Using lDBC As DbCommand = DBHelper.NewDBCommand
+                    ' COUNT(0) counts every row, including rows with null columns.
+                    lDBC.CommandText = "SELECT COUNT(0) FROM [" & mStrTableName & "]"
+                    Return CType(lDBC.ExecuteScalar, Integer)
+                End Using
             Catch ex As Exception
                 ex.Source = mClassName + "Count()" + ex.Source
                 Throw ex
@@ -449,13 +451,13 @@ Namespace DataAccess
         '*********************************************************************************
         '*********************************************************************************
         Public Sub MoveFirst()
-            Dim lDBC As DbCommand
             Try
-                lDBC = DBHelper.NewDBCommand
-                ' LIMIT 1 has no ORDER BY, so which row comes first is left to SQLite. On an empty
-                ' table ExecuteScalar returns Nothing, and Record then clears the current row.
-                lDBC.CommandText = "SELECT [" & mTable.Columns(0).ColumnName & "] FROM [" & mStrTableName & "] LIMIT 1"
-                Record(lDBC.ExecuteScalar)
+                Using lDBC As DbCommand = DBHelper.NewDBCommand
+                    ' LIMIT 1 has no ORDER BY, so which row comes first is left to SQLite. On an empty
+                    ' table ExecuteScalar returns Nothing, and Record then clears the current row.
+                    lDBC.CommandText = "SELECT [" & mTable.Columns(0).ColumnName & "] FROM [" & mStrTableName & "] LIMIT 1"
+                    Record(lDBC.ExecuteScalar)
+                End Using
             Catch ex As Exception
                 ex.Source = mClassName + "MoveFirst()" + ex.Source
                 Throw ex

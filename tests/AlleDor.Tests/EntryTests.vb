@@ -77,11 +77,47 @@ Public Class EntryTests
 
     <Test()> _
     Public Sub DoubleClickOnTheCommentCopiesItAsHtml()
+        Dim lDoubleClick As Action = _
+            Sub()
+                Using lDialogs As New Dialogs(CType(Sub(f) CType(f, frmEditRT).cmdCancel.PerformClick(), Action(Of Form)))
+                    TestEnv.Invoke(mMain.txComment.editRichTextBox, "OnDoubleClick", EventArgs.Empty)
+                End Using
+            End Sub
         TestEnv.TypeInto(mMain, mMain.txComment, "a note")
-        Using lDialogs As New Dialogs(CType(Sub(f) CType(f, frmEditRT).cmdCancel.PerformClick(), Action(Of Form)))
-            TestEnv.Invoke(mMain.txComment.editRichTextBox, "OnDoubleClick", EventArgs.Empty)
-        End Using
+        lDoubleClick()
         Assert.That(Clipboard.GetText(), Does.Contain("a note").And.Contains("<"))
+
+        TestEnv.TypeInto(mMain, mMain.txComment, "://example.org")
+        lDoubleClick()
+        Assert.That(Clipboard.GetText(), Does.Contain("href=""://example.org"""))
+    End Sub
+
+    <Test()> _
+    Public Sub FontBoxesFollowTheCaretWithoutChangingTheText()
+        Assert.That(New RichTextBoxEx().UserAction, Iz.False)
+        Dim lBox As RichTextBoxEx = mMain.txComment
+        Dim lFonts() As String = Drawing.FontFamily.Families.Take(2).Select(Function(f) f.Name).ToArray()
+        lBox.RichText = String.Format("{{\rtf1\ansi{{\fonttbl{{\f0 {0};}}{{\f1 {1};}}}}\f0\fs40 a\f1\fs20 b\par}}", lFonts(0), lFonts(1))
+        lBox.editRichTextBox.Select(1, 0)
+        lBox.editRichTextBox.Select(1, 1)
+        Assert.That(lBox.editRichTextBox.SelectionFont.Name, Iz.EqualTo(lFonts(1)))
+        Assert.That(lBox.editRichTextBox.SelectionFont.Size, Iz.EqualTo(10))
+        Assert.That(lBox.UserAction, Iz.False)
+    End Sub
+
+    <Test()> _
+    Public Sub ShortcutKeysFormatOnceAndCtrlShiftLSetsBullets()
+        Dim lBox As RichTextBoxEx = mMain.txComment
+        TestEnv.TypeInto(mMain, lBox, "word")
+        lBox.editRichTextBox.SelectAll()
+        Dim lBold As New KeyEventArgs(Keys.Control Or Keys.B)
+        TestEnv.Invoke(lBox.editRichTextBox, "OnKeyDown", lBold)
+        Assert.That(lBox.editRichTextBox.SelectionFont.Bold, Iz.True)
+        Assert.That(lBold.Handled, Iz.True)
+
+        Dim lBullets As New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.L)
+        TestEnv.Invoke(lBox.editRichTextBox, "OnKeyDown", lBullets)
+        Assert.That(lBullets.Handled, Iz.True)
     End Sub
 
     <Test()> _
@@ -187,6 +223,10 @@ Public Class EntryTests
     Public Sub ContextMenuActsOnTheBox()
         mMain.txGrammarSL.SetText("hello world")
         Dim lMenu As ContextMenuStrip = mMain.txGrammarSL.ContextMenuStrip
+        ' Shown on a control that is no text box (before any box showed it), the menu has no box
+        ' as its source.
+        Assert.DoesNotThrow(Sub() lMenu.Show(mMain.lstEntries, Drawing.Point.Empty))
+        lMenu.Close()
         ' Mono's own menu of a text box (its getter hides it) would come first and wait for the user.
         Assert.That(GetType(Control).GetField("context_menu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(mMain.txGrammarSL), Iz.Null)
         ' A right click is the window message that asks the box for its context menu.

@@ -8,7 +8,7 @@ Imports AlleDor.DataAccess
 <TestFixture()> _
 Public Class ExportTests
 
-    Private Const Bold As String = "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs20 plain {\b strong} end\par}"
+    Private Const Bold As String = "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}{\colortbl;\red200\green0\blue0;}\f0\fs20 plain {\b strong} \cf1 end\par}"
     Private mMain As frmMain
     Private mFile As String
 
@@ -82,6 +82,7 @@ Public Class ExportTests
         Dim lHtml As String = Export(eExportType.TXT, eRTFFormat.HTML)
         Assert.That(lHtml, Does.Contain("strong"))
         Assert.That(lHtml, Does.Contain("<b>").Or.Contains("<B>").Or.Contains("bold"))
+        Assert.That(lHtml, Does.Contain("color: #C80000"))
     End Sub
 
     <Test()> _

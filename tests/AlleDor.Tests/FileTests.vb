@@ -106,6 +106,22 @@ Public Class FileTests
     End Sub
 
     <Test()> _
+    Public Sub AFailedCreateLeavesNoTransactionOpen()
+        Dim lMain As frmMain = TestEnv.StartMain()
+        Dim lFile As String = gGlossary.DataBaseName
+        ' Created again over itself, the glossary fails at its first table.
+        Assert.Catch(Sub() gGlossary.SetDataBaseNew(lFile))
+        gGlossary.SetDatabase(lFile)
+
+        TestEnv.TypeInto(lMain, lMain.txEntry, "still saved")
+        Using lDialogs As New Dialogs("OK")
+            lMain.tbSave.PerformClick()
+            Assert.That(lDialogs.Seen, Iz.Empty)
+        End Using
+        Assert.That(TestEnv.Query("SELECT [Entry] FROM [Terminology]").Rows(0)(0), Iz.EqualTo("still saved"))
+    End Sub
+
+    <Test()> _
     Public Sub SaveAsWritesTheEntriesOnScreenIntoTheNewFile()
         Dim lMain As frmMain = TestEnv.StartMain()
         Dim lOld As String = gGlossary.DataBaseName

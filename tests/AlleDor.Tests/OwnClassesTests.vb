@@ -102,4 +102,54 @@ Public Class OwnClassesTests
         lForm.Dispose()
     End Sub
 
+    <Test()> _
+    Public Sub ComboBoxKeepsItsStyleThroughReadOnlyAndSetIndexTakesAnEmptyList()
+        Dim lBox As New ComboBoxEx
+        Dim lBase As ComboBox = lBox
+        Assert.That(lBase.DropDownStyle, Iz.EqualTo(ComboBoxStyle.DropDownList))
+        lBox.ReadOnly = True
+        lBox.ReadOnly = True
+        lBox.ReadOnly = False
+        Assert.That(lBase.DropDownStyle, Iz.EqualTo(ComboBoxStyle.DropDownList))
+
+        lBox.ReadOnly = True
+        lBox.DropDownStyle = ComboBoxStyle.DropDown
+        Assert.That(lBase.DropDownStyle, Iz.EqualTo(ComboBoxStyle.Simple))
+        lBox.ReadOnly = False
+        Assert.That(lBase.DropDownStyle, Iz.EqualTo(ComboBoxStyle.DropDown))
+
+        Assert.DoesNotThrow(Sub() lBox.SetIndex(DBNull.Value, -1))
+    End Sub
+
+    <Test()> _
+    Public Sub NumberAndDateBoxesKeepAnEmptyOrMaskedValue()
+        Dim lBox As New TextBoxEx With {.InputMode = TextBoxEx.eInputmode.eim_Integer, .MinValue = 5}
+        lBox.UserAction = True
+        Dim lArgs As New ComponentModel.CancelEventArgs()
+        TestEnv.Invoke(lBox, "OnValidating", lArgs)
+        Assert.That(lArgs.Cancel, Iz.False)
+        Assert.That(lBox.GetValue(), Iz.EqualTo(DBNull.Value))
+
+        lBox.FormatMask = "#,##0"
+        lBox.Text = "1234"
+        Assert.That(lBox.Text, Iz.EqualTo("1,234"))
+        Assert.That(lBox.GetValue(), Iz.EqualTo(1234))
+
+        lBox.InputMode = TextBoxEx.eInputmode.eim_Date
+        lBox.DateValue = Nothing
+        Assert.That(lBox.Text, Iz.Empty)
+    End Sub
+
+    <Test()> _
+    Public Sub DateRangeComparesTheDaysOnly()
+        Assert.That(Helper.DateInrangeEx(New Date(2026, 5, 3, 8, 0, 0), New Date(2026, 5, 3, 12, 0, 0), New Date(2026, 5, 3, 6, 0, 0)), Iz.True)
+        Assert.That(Helper.DateInrangeEx(New Date(2026, 5, 4), New Date(2026, 5, 3, 12, 0, 0), New Date(2026, 5, 3)), Iz.False)
+    End Sub
+
+    <Test()> _
+    Public Sub MailWithoutSubjectStartsItsQueryWithTheBody()
+        Assert.That(TestEnv.HandedToSystem(Sub() Helper.SendMail("help@vendor.example", "", "text", "")), _
+                    Iz.EqualTo("mailto:help@vendor.example?Body=text" & vbLf))
+    End Sub
+
 End Class
