@@ -106,7 +106,7 @@ Public Class EntryTests
     End Sub
 
     <Test()> _
-    Public Sub ShortcutKeysFormatOnceAndCtrlShiftLSetsBullets()
+    Public Sub ShortcutKeysFormatOnceAndCtrlShiftLIsTakenForBullets()
         Dim lBox As RichTextBoxEx = mMain.txComment
         TestEnv.TypeInto(mMain, lBox, "word")
         lBox.editRichTextBox.SelectAll()
