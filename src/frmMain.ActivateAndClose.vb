@@ -1,4 +1,3 @@
-Imports AlleDor.Enums
 Imports Microsoft.Win32
 Imports System.Data
 Imports System.Data.SQLite

@@ -1,7 +1,5 @@
-Imports System.Threading, System.Data.SqlClient
 
 Imports AlleDor.Helper
-Imports AlleDor.SharedGlossary
 Imports AlleDor.DataAccess
 
 Partial Public Class frmMain

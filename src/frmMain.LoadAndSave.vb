@@ -2,7 +2,6 @@ Imports System.Data.SQLite
 Imports AlleDor.DataAccess
 Imports Modena
 Imports AlleDor.International
-Imports AlleDor.ExtensionsInfoNode
 Imports AlleDor.Settings
 Imports System.Web.HttpUtility
 
