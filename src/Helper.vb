@@ -162,7 +162,7 @@ Public Class Helper
         Try
             'Pfad String erzeugen
             Dim p As New LogFile("Err")
-            p.Write(AlleDor.Helper.FullTextFromExeption(Ex))
+            p.Write(AlleDor.Helper.FullTextFromException(Ex))
             p = Nothing
         Catch
         End Try
@@ -709,35 +709,35 @@ Public Class Helper
     ''' Flattens an exception into log text: type, message, source, stack trace and target site. For
     ''' the two database exception types it adds the table, key, field and values they carry.
     ''' </summary>
-    Public Shared Function FullTextFromExeption(ByVal p As System.Exception) As String
+    Public Shared Function FullTextFromException(ByVal p As System.Exception) As String
         'String erzeugen
-        FullTextFromExeption = p.GetType.ToString
+        FullTextFromException = p.GetType.ToString
 
-        FullTextFromExeption &= vbCrLf & "Message ---" & vbCrLf & p.Message
-        FullTextFromExeption &= vbCrLf & "Source ---" & vbCrLf & p.Source
-        FullTextFromExeption &= vbCrLf & "StackTrace ---" & vbCrLf & p.StackTrace
+        FullTextFromException &= vbCrLf & "Message ---" & vbCrLf & p.Message
+        FullTextFromException &= vbCrLf & "Source ---" & vbCrLf & p.Source
+        FullTextFromException &= vbCrLf & "StackTrace ---" & vbCrLf & p.StackTrace
 
         ' TargetSite is Nothing for an exception that was created but never thrown.
-        If p.TargetSite IsNot Nothing Then FullTextFromExeption &= vbCrLf & "TargetSite ---" & vbCrLf & p.TargetSite.ToString
+        If p.TargetSite IsNot Nothing Then FullTextFromException &= vbCrLf & "TargetSite ---" & vbCrLf & p.TargetSite.ToString
         If TypeOf p Is DorrelinExceptionDBReadFailed Then
             With CType(p, DorrelinExceptionDBReadFailed)
-                FullTextFromExeption &= vbCrLf & "Data-Table:" & .DataTable
-                FullTextFromExeption &= vbCrLf & "Key: " & .KeyField.ToString
-                FullTextFromExeption &= vbCrLf & "Field: " & .DataField
-                FullTextFromExeption &= vbCrLf & "Value: " & .ErrData
+                FullTextFromException &= vbCrLf & "Data-Table:" & .DataTable
+                FullTextFromException &= vbCrLf & "Key: " & .KeyField.ToString
+                FullTextFromException &= vbCrLf & "Field: " & .DataField
+                FullTextFromException &= vbCrLf & "Value: " & .ErrData
             End With
         End If
         If TypeOf p Is DorrelinExceptionsDataAdapterFillError Then
             With CType(p, DorrelinExceptionsDataAdapterFillError)
-                FullTextFromExeption &= vbCrLf & "Data-Table:" & .DataTable.TableName
+                FullTextFromException &= vbCrLf & "Data-Table:" & .DataTable.TableName
                 ' GetUpperBound(0) is -1 for an empty array, so no field lines are written then.
                 For i As Integer = 0 To .FieldValues.GetUpperBound(0)
-                    FullTextFromExeption &= vbCrLf & String.Format("Field ({0}): ", i)
+                    FullTextFromException &= vbCrLf & String.Format("Field ({0}): ", i)
                     ' Nothing entries print as "[NULL]" so their position in the list still shows.
                     If .FieldValues(i) Is Nothing Then
-                        FullTextFromExeption &= "[NULL]"
+                        FullTextFromException &= "[NULL]"
                     Else
-                        FullTextFromExeption &= .FieldValues(i).ToString
+                        FullTextFromException &= .FieldValues(i).ToString
                     End If
                 Next
             End With
@@ -762,7 +762,7 @@ Public Class Helper
         'ResultString generieren
         Dim Result As New System.Text.StringBuilder(Path.Length)
         'Höchsten Ordner speichern
-        Dim HighesFolder As String = Folders(Folders.Length - 1)
+        Dim HighestFolder As String = Folders(Folders.Length - 1)
         ' Stays empty if even the first folder plus "...\" and the last folder is too wide, and
         ' that empty string is returned.
         Dim OldResult As String = ""
@@ -780,10 +780,10 @@ Public Class Helper
             Result.Append(Folders(intPos) & "\")
             ' The first candidate reaching Length ends the loop, and the previous candidate, which
             ' still fit, is returned.
-            If TextRenderer.MeasureText(Result.ToString & "...\" & HighesFolder, TextFont).Width >= Length Then
+            If TextRenderer.MeasureText(Result.ToString & "...\" & HighestFolder, TextFont).Width >= Length Then
                 Return OldResult
             Else
-                OldResult = Result.ToString & "...\" & HighesFolder
+                OldResult = Result.ToString & "...\" & HighestFolder
             End If
         Next
         Return OldResult

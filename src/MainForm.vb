@@ -46,7 +46,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub tsPastItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPasteItem.Click
+    Private Sub tsPasteItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPasteItem.Click
         Try
             ClipBoardToRecord()
         Catch ex As Exception

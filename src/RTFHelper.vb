@@ -62,13 +62,13 @@ Public Class RTFHelper
         If lItemArray(lCol).ToString.ToLower.StartsWith("{\rtf") Then
           lItemArray(lCol) = RTF2HTML(lItemArray(lCol).ToString)
         Else
-          lItemArray(lCol) = Text2HTMl(lItemArray(lCol).ToString)
+          lItemArray(lCol) = Text2HTML(lItemArray(lCol).ToString)
         End If
       Next
       lValue.ItemArray = lItemArray
     Next
   End Sub
-  Public Function Text2HTMl(ByVal pText As String) As String
+  Public Function Text2HTML(ByVal pText As String) As String
     Return HttpUtility.HtmlEncode(pText)
   End Function
   Public Function RTF2HTML(ByVal pRTF As String) As String

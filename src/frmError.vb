@@ -73,7 +73,7 @@ Public Class frmError
 
     Private Function WholeText() As String
         ' Collects the full report text for the mail.
-        Return Helper.FullTextFromExeption(Me.mException)
+        Return Helper.FullTextFromException(Me.mException)
     End Function
 
 #End Region 'Methods

@@ -63,5 +63,5 @@ Partial Class frmMain
     Friend WithEvents lbDefinitionSL As System.Windows.Forms.Label
     Friend WithEvents txDefinitionSL As AlleDor.RichTextBoxEx
     Friend WithEvents txDefinitionTL As AlleDor.RichTextBoxEx
-    Friend WithEvents lbDefinionTL As System.Windows.Forms.Label
+    Friend WithEvents lbDefinitionTL As System.Windows.Forms.Label
 End Class

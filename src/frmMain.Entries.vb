@@ -494,7 +494,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Search Web"
-    Private Sub ToogleFormSInternet()
+    Private Sub ToggleFormSInternet()
         Try
             ' Close relies on the FormClosed handler to clear the field and uncheck the menu item,
             ' so the next toggle creates a new window.
@@ -512,7 +512,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsSearchInet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsSearchInet.Click
-        ToogleFormSInternet()
+        ToggleFormSInternet()
     End Sub
 
     ''' <summary>
@@ -537,7 +537,7 @@ Partial Public Class frmMain
 
 #Region "Help Code"
     Private Sub tsSearchWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsSearchWeb.Click
-        ToogleFormSInternet()
+        ToggleFormSInternet()
     End Sub
 
     Private Sub tsShowHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsShowHelp.Click

@@ -247,7 +247,7 @@ Partial Public Class frmMain
             lbDomainTL.Text = .Text(505)
             lbSubDomainTL.Text = .Text(506)
             lbDefinitionSL.Text = .Text(507)
-            lbDefinionTL.Text = .Text(508)
+            lbDefinitionTL.Text = .Text(508)
             lbContextSL.Text = .Text(509)
             lbContextTL.Text = .Text(510)
             lbReferenceDefSL.Text = .Text(511)

@@ -101,7 +101,7 @@ Partial Class frmMain
         Me.lbDefinitionSL = New System.Windows.Forms.Label()
         Me.txDefinitionSL = New AlleDor.RichTextBoxEx()
         Me.txDefinitionTL = New AlleDor.RichTextBoxEx()
-        Me.lbDefinionTL = New System.Windows.Forms.Label()
+        Me.lbDefinitionTL = New System.Windows.Forms.Label()
         Me.txContextSL = New AlleDor.RichTextBoxEx()
         Me.txContextTL = New AlleDor.RichTextBoxEx()
         Me.lbContextSL = New System.Windows.Forms.Label()
@@ -876,14 +876,14 @@ Partial Class frmMain
         Me.txDefinitionTL.TabIndex = 39
         Me.txDefinitionTL.WordWrap = True
         '
-        'lbDefinionTL
+        'lbDefinitionTL
         '
-        Me.lbDefinionTL.AutoSize = True
-        Me.lbDefinionTL.Location = New System.Drawing.Point(556, 314)
-        Me.lbDefinionTL.Name = "lbDefinionTL"
-        Me.lbDefinionTL.Size = New System.Drawing.Size(78, 13)
-        Me.lbDefinionTL.TabIndex = 38
-        Me.lbDefinionTL.Text = "Definition TL"
+        Me.lbDefinitionTL.AutoSize = True
+        Me.lbDefinitionTL.Location = New System.Drawing.Point(556, 314)
+        Me.lbDefinitionTL.Name = "lbDefinitionTL"
+        Me.lbDefinitionTL.Size = New System.Drawing.Size(78, 13)
+        Me.lbDefinitionTL.TabIndex = 38
+        Me.lbDefinitionTL.Text = "Definition TL"
         '
         'txContextSL
         '
@@ -1214,7 +1214,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.txContextTL)
         Me.Controls.Add(Me.txContextSL)
         Me.Controls.Add(Me.txDefinitionTL)
-        Me.Controls.Add(Me.lbDefinionTL)
+        Me.Controls.Add(Me.lbDefinitionTL)
         Me.Controls.Add(Me.txDefinitionSL)
         Me.Controls.Add(Me.lbDefinitionSL)
         Me.Controls.Add(Me.txSubDomainSL)

@@ -406,7 +406,7 @@ Namespace DataAccess
         Public Sub ExportToXML()
             Dim sqliteConnection As New Data.SQLite.SQLiteConnection
             Dim Adapter As Data.SQLite.SQLiteDataAdapter
-            Dim DataTabel As DataTable
+            Dim lDataTable As DataTable
 
             Try
                 With sqliteConnection
@@ -416,15 +416,15 @@ Namespace DataAccess
 
                 Adapter = New Data.SQLite.SQLiteDataAdapter("SELECT * FROM [TableName]", sqliteConnection)
 
-                DataTabel = New DataTable
-                With DataTabel
+                lDataTable = New DataTable
+                With lDataTable
                     .TableName = "SQLiteTable"
                     .Locale = System.Globalization.CultureInfo.InvariantCulture
                 End With
 
-                Adapter.Fill(DataTabel)
+                Adapter.Fill(lDataTable)
 
-                DataTabel.WriteXml("C:\Test.XML", True)
+                lDataTable.WriteXml("C:\Test.XML", True)
             Finally
                 If Adapter IsNot Nothing Then Adapter.Dispose()
                 sqliteConnection.Dispose()

@@ -83,7 +83,7 @@ Namespace DataAccess
             Dim lParameter As DbParameter
             Dim lSelectText As String
             Dim lStrWhereKey As String
-            Dim lBolAllColums As Boolean
+            Dim lBolAllColumns As Boolean
             Dim lSBFields As StringBuilder
             Dim lSBParams As StringBuilder
             Dim lSBFieldValues As StringBuilder
@@ -142,7 +142,7 @@ Namespace DataAccess
                 lSBFields = New StringBuilder(4096)
                 lSBParams = New StringBuilder(4096)
                 lSBFieldValues = New StringBuilder(4096)
-                lBolAllColums = False
+                lBolAllColumns = False
                 ' Each column gets its own insert and update parameter. For columns Id and Term
                 ' this builds "INSERT INTO [T] ([Id], [Term]) VALUES (@Id, @Term)" and "UPDATE [T]
                 ' SET [Id] = @Id, [Term] = @Term WHERE ([Id] = @Id)".
@@ -162,14 +162,14 @@ Namespace DataAccess
                         .SourceVersion = DataRowVersion.Current
                     End With
                     mAdapter.UpdateCommand.Parameters.Add(lParameter)
-                    ' lBolAllColums is set after the first column, so ", " goes before every
+                    ' lBolAllColumns is set after the first column, so ", " goes before every
                     ' column but the first.
-                    If lBolAllColums Then
+                    If lBolAllColumns Then
                         lSBFields.Append(", ")
                         lSBParams.Append(", ")
                         lSBFieldValues.Append(", ")
                     Else
-                        lBolAllColums = True
+                        lBolAllColumns = True
                     End If
                     With lSBFields
                         .Append("[")
