@@ -62,14 +62,12 @@ Public Class Export2Word
                 ' A paragraph before each paste separates the entries.
                 mWordExp.Selection.TypeParagraph()
                 mWordExp.Selection.Paste()            ' einfügen in das Haupt-Dokument
-                Dim zDeleteMe As String = System.IO.Path.GetTempFileName()
                 With mWord ' aufräumen
                     .ScreenUpdating = True
                     .ScreenRefresh()
                     .Visible = True
                     .ActiveWindow.Close(False)
                 End With
-                File.Delete(zDeleteMe)
             Next
 
             ' Aufräumen

@@ -56,7 +56,7 @@ Partial Public Class frmMain
                 ' translation have text. ShowCurrentRowState applies the same rule, so merely
                 ' displaying a row can change its state.
                 If lState = eState.Undefined AndAlso .Item("Entry").ToString.Length > 0 AndAlso .Item("Translation").ToString.Length > 0 Then
-                    cmdState.ImageIndex = 1
+                    cmdState.ImageIndex = eLights.Amber
                     cmdState.Text = gGlossary.Localisation.Text(641)
                     CurrentRow.Item("State") = eState.InWork
                 End If
@@ -642,22 +642,22 @@ Partial Public Class frmMain
         Select Case lState
             Case eState.Undefined
                 If Not CurrentRow.Item("Entry").ToString.Length = 0 AndAlso Not CurrentRow.Item("Translation").ToString.Length = 0 Then
-                    cmdState.ImageIndex = 1
+                    cmdState.ImageIndex = eLights.Amber
                     cmdState.Text = gGlossary.Localisation.Text(641)
                     CurrentRow.Item("State") = eState.InWork
                 Else
-                    cmdState.ImageIndex = -1
+                    cmdState.ImageIndex = eLights.Undefined
                     cmdState.Text = gGlossary.Localisation.Text(640)
                 End If
             Case eState.Stopped
-                cmdState.ImageIndex = 2
+                cmdState.ImageIndex = eLights.Red
                 cmdState.Text = gGlossary.Localisation.Text(644)
             Case eState.InWork
-                cmdState.ImageIndex = 1
+                cmdState.ImageIndex = eLights.Amber
                 cmdState.Text = gGlossary.Localisation.Text(641)
             ' Done, and any value not listed above, shows as Done.
             Case Else
-                cmdState.ImageIndex = 0
+                cmdState.ImageIndex = eLights.Green
                 cmdState.Text = gGlossary.Localisation.Text(642)
         End Select
     End Sub

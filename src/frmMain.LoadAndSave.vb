@@ -592,7 +592,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub AdaptMRU()
-        Dim lMenuEntry As ToolStripMenuItem
         Dim lPath As String
 
         Dim lMRUMenu() As ToolStripMenuItem = _
@@ -817,7 +816,7 @@ Partial Public Class frmMain
                 txReferenceEntrySL.Text = ""
                 txReferenceEntryTL.Text = ""
                 txComment.Text = ""
-                Me.cmdState.ImageIndex = 2
+                Me.cmdState.ImageIndex = eLights.Red
                 Me.cmdState.Text = gGlossary.Localisation.Text(640)
                 Exit Sub
             End If
