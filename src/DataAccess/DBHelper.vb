@@ -86,8 +86,7 @@ Public Class DBHelper
 	End Function
 
 	Public Shared Function NewDBAdapter() As DbDataAdapter
-		Dim t As SQLiteDataAdapter = New SQLiteDataAdapter()
-		Return t
+		Return New SQLiteDataAdapter()
 	End Function
 
 	Public Shared Function NewDBCommand() As DbCommand
