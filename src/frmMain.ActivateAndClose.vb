@@ -12,14 +12,6 @@ Partial Public Class frmMain
     Inherits AlleDor.frmTemplate
     Implements iLocalisation
 
-#Region "STATE"
-
-#End Region
-
-#Region "DataTable"
-
-#End Region
-
 #Region "ROUTINES"
     ''' <summary>
     ''' Dirty control flag

@@ -83,10 +83,6 @@ Partial Public Class frmMain
 #Region "Declarations"
 
     '
-    ' current data file and dirty flag
-    '
-
-    '
     ' recent files
     '
     Private mMRUFiles As MRU
@@ -112,14 +108,8 @@ Partial Public Class frmMain
     '
     Private CurrentRow As System.Data.DataRow
 
-    '
-    ' updating flag -> to avoid circular refs
-    '
-
     'LastUsed Values
     Private mLastSubDomainTL As String
-
-    'ForceUnload
 
 
 #End Region
