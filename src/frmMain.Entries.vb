@@ -192,7 +192,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub SaveasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsFileSaveAs.Click
+    Private Sub tsFileSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsFileSaveAs.Click
         Try
             Dim lDBPath As String = GetNewDataBase()
 
@@ -526,11 +526,11 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Entry menu events"
-    Private Sub DeleteItemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemDelete.Click
+    Private Sub tsItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemDelete.Click
         DeleteRecord()
     End Sub
 
-    Private Sub NewItemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemAdd.Click
+    Private Sub tsItemAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemAdd.Click
         NewRecord()
     End Sub
 #End Region
@@ -662,7 +662,7 @@ Partial Public Class frmMain
         End Select
     End Sub
 
-    Private Sub StateToolStripMenuItem_DropDownOpening(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemState.DropDownOpening
+    Private Sub tsItemState_DropDownOpening(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsItemState.DropDownOpening
         Try
             Dim lState As eState = CIntEx(CurrentRow.Item("State"))
 
