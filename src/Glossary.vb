@@ -16,7 +16,7 @@ Public Class Glossary
 
     Private mLocalisation As International.Localisation = Nothing
 
-    Private Const mClassName As String = "." & "glossary" & "."
+    Private Const mClassName As String = ".glossary."
     Private Const mRegKeyBase = "software\dorrelin\glossary"
 
     Private mBolShuttingDown As Boolean
