@@ -201,7 +201,6 @@ Partial Public Class frmMain
                 gGlossary.SetDataBaseNew(lDBPath)
                 AttachAll()
 
-                Dim lDT As DataTable = DataTable.Clone
                 For Each lDR As DataRow In DataTable.Rows
                     ' SetModified is only allowed on Unchanged rows, so only those are flagged
                     ' here; Added and Modified rows are already pending. Flagging every row makes
