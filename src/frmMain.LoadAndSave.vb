@@ -792,7 +792,7 @@ Partial Public Class frmMain
             ' IsScreenUpdating stays set while the fields are filled and is cleared in Finally
             ' even on error.
             Me.IsScreenUpdating = True
-            ' With no current row, every field is emptied and the state button shows image 2
+            ' With no current row, every field is emptied and the state button shows the red light
             ' with text 640.
             If Me.CurrentRow Is Nothing Then
                 txEntry.Clear()
